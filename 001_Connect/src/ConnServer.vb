@@ -1,0 +1,142 @@
+Imports System
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Collections
+Imports System.Threading
+Imports System.Globalization
+
+Public Class ConnServer
+    Implements IConnect
+
+    Const PORT_NUM As Integer = 10000
+    Const SEPARATOR As String = "|"
+    Dim _UserName As String
+    Private clients As New Hashtable
+    Private listener As TcpListener
+    Public Event GotMessage(ByVal Message As String) Implements IConnect.GotMessage
+    Public Event GotSysMessage(ByVal Action As String) Implements IConnect.GotSysMessage
+    Public Event GotAction(ByVal Action As String) Implements IConnect.GotAction
+
+    Public Sub New()
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
+    End Sub
+    Public Property UserName() As String
+        Get
+            Return _UserName
+        End Get
+        Set(ByVal Value As String)
+            _UserName = Value
+        End Set
+    End Property
+    Public Sub DoListen()
+        Try
+            listener = New TcpListener(IPAddress.Any, PORT_NUM)
+            listener.Start()
+            Do While True
+                Dim client As New UserConnection(listener.AcceptTcpClient)
+                AddHandler client.LineReceived, AddressOf OnLineReceived
+            Loop
+
+        Catch ex As Exception
+            Dim objEr As New ErrorLog
+            objEr.Log("ConnServer.DoListen", ex)
+            StopServer()
+        End Try
+    End Sub
+
+    Public Sub BroadCast(ByVal Command As String, ByVal Message As String) Implements IConnect.BroadCast
+        Dim c As UserConnection
+        Dim de As DictionaryEntry
+
+        Dim en As IDictionaryEnumerator = clients.GetEnumerator
+        While en.MoveNext
+            de = CType(en.Current, DictionaryEntry)
+            c = CType((de.Value), UserConnection)
+            If Command = "CHAT" Or Command = "SYSMSG" Then
+                c.SendData(Command & "|" & _UserName & ":" & Message)
+            Else
+                c.SendData(Command & "|" & Message)
+            End If
+        End While
+    End Sub
+
+    Public Sub StopServer()
+        Try
+            BroadCast("SYSMSG", "You left the chat. Server stopped")
+            BroadCast("DISC", "")
+        Catch
+        Finally
+            listener.Stop()
+        End Try
+    End Sub
+
+    Private Sub OnLineReceived(ByVal sender As UserConnection, ByVal data As String)
+        Dim msg As String() = data.Split(Convert.ToChar("|"))
+        Select Case msg(0)
+            Case Commands.CONNECT
+                ConnectUser(msg(1), sender)
+            Case Commands.CHAT
+                GotChat(msg(1), sender)
+            Case Commands.SYSMSG
+                GotSysMsg(msg(1), sender)
+            Case Commands.DISCONNECT
+                DisconnectUser(sender)
+            Case Commands.ACTION
+                OnGotAction(msg(1))
+        End Select
+    End Sub
+    Private Sub ReplyToSender(ByVal strMessage As String, ByVal sender As UserConnection)
+        sender.SendData(strMessage)
+    End Sub
+    Private Sub ConnectUser(ByVal UserName As String, ByVal sender As UserConnection)
+        If clients.ContainsKey(UserName) Or _UserName = UserName Then
+            ReplyToSender(Commands.REFUSE & "|", sender)
+        Else
+            sender.Name = UserName
+            clients.Add(sender.Name, sender)
+            OnGotSysMessage(UserName & " has joined the chat.")
+            ReplyToSender(Commands.JOIN & "|", sender)
+            SendToClients(Commands.SYSMSG & "|" & sender.Name & " has joined the chat.", sender)
+        End If
+    End Sub
+    Private Sub SendToClients(ByVal Message As String, ByVal sender As UserConnection)
+        Dim c As UserConnection
+        Dim de As DictionaryEntry
+        Dim en As IDictionaryEnumerator = clients.GetEnumerator
+        While en.MoveNext
+            de = CType(en.Current, DictionaryEntry)
+            c = CType((de.Value), UserConnection)
+            If c.Name <> sender.Name Then
+                c.SendData(Message)
+            End If
+        End While
+    End Sub
+
+    Private Sub DisconnectUser(ByVal sender As UserConnection)
+        OnGotSysMessage(sender.Name & " has left the chat.")
+        SendToClients(Commands.SYSMSG & "|" & sender.Name & " has Disconnected.", sender)
+        clients.Remove(sender.Name)
+    End Sub
+
+    Private Sub OnGotMessage(ByVal Message As String)
+        RaiseEvent GotMessage(Message)
+    End Sub
+
+    Private Sub OnGotSysMessage(ByVal Message As String)
+        RaiseEvent GotSysMessage(Message)
+    End Sub
+
+    Private Sub OnGotAction(ByVal Action As String)
+        RaiseEvent GotAction(Action)
+    End Sub
+
+    Private Sub GotChat(ByVal message As String, ByVal sender As UserConnection)
+        OnGotMessage(sender.Name & ":" & message)
+        SendToClients(Commands.CHAT & "|" & sender.Name & ": " & message, sender)
+    End Sub
+
+    Private Sub GotSysMsg(ByVal message As String, ByVal sender As UserConnection)
+        OnGotSysMessage(sender.Name & ":" & message)
+        SendToClients(Commands.SYSMSG & "|" & sender.Name & ": " & message, sender)
+    End Sub
+End Class

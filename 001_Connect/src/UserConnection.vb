@@ -1,0 +1,76 @@
+Imports System
+Imports System.Net.Sockets
+Imports System.Text
+Imports System.Threading
+
+Public Class UserConnection
+    Const READ_BUFFER_SIZE As Integer = 512
+    Private client As TcpClient
+    Private readBuffer(READ_BUFFER_SIZE) As Byte
+    Private strName As String
+    Private CmdTxt As New StringBuilder
+    Public Event LineReceived(ByVal sender As UserConnection, ByVal Data As String)
+
+    Public Sub New(ByVal client As TcpClient)
+        Me.client = client
+        Me.client.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf StreamReceiver, Nothing)
+    End Sub
+    Public Property Name() As String
+        Get
+            Return strName
+        End Get
+        Set(ByVal Value As String)
+            strName = Value
+        End Set
+    End Property
+    Public Sub SendData(ByVal Data As String)
+        Try
+            '-- Ensure that only one thread sends data at a time
+            SyncLock client.GetStream
+                Dim dataBytes() As Byte = System.Text.Encoding.Unicode.GetBytes(System.Convert.ToString(Data & Char.ConvertFromUtf32(10)))
+                Dim networkStream As NetworkStream = client.GetStream
+                networkStream.Write(dataBytes, 0, dataBytes.Length)
+                networkStream.Flush()
+            End SyncLock
+        Catch ex As Exception
+            Dim objEr As New ErrorLog
+            objEr.Log("UserConn.SendData", ex)
+        End Try
+
+    End Sub
+    Private Sub StreamReceiver(ByVal ar As IAsyncResult)
+        Dim strData As String
+        Try
+            Dim bytesIn As Integer
+            SyncLock client.GetStream
+                bytesIn = client.GetStream.EndRead(ar)
+            End SyncLock
+            If bytesIn < 1 Then
+                Exit Sub
+            End If
+            BuildData(readBuffer, bytesIn)
+            ' relaunch another asyncread
+            SyncLock client.GetStream
+                client.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, _
+                AddressOf StreamReceiver, Nothing)
+            End SyncLock
+        Catch ex As Exception
+            Dim objEr As New ErrorLog
+            objEr.Log("UserConn.StreamReceiver", ex)
+        End Try
+    End Sub
+
+    Private Sub BuildData(ByVal bytes() As Byte, ByVal count As Integer)
+        Dim i As Integer
+        For i = 0 To count - 1 Step 2
+            If bytes(i) = 13 Then
+                Dim objTxt As String
+                objTxt = CmdTxt.ToString
+                RaiseEvent LineReceived(Me, objTxt)
+                CmdTxt = New StringBuilder
+            Else
+                CmdTxt.Append(Convert.ToChar(bytes(i)))
+            End If
+        Next
+    End Sub
+End Class
