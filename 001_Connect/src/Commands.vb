@@ -7,3 +7,9 @@ Public Class Commands
     Public Const JOIN As String = "JOIN"
     Public Const REFUSE As String = "REFUSE"
 End Class
+
+Public Enum eType
+    Chat
+    Command
+    SysMsg
+End Enum

@@ -1,37 +1,3 @@
-#Region "Delegates and Events"
-''' <summary>
-''' Delegates used with Control.Invoke to run handlers on the UI thread. Each signature must
-''' match the method it wraps, or Invoke fails at run time.
-''' </summary>
-Delegate Sub MessageAddedHandler(ByVal Message As String)
-Delegate Sub SysMessageAddedHandler(ByVal Message As String)
-Delegate Sub SiteMoveHandler(ByVal SiteNumber As Integer)
-Delegate Sub SiteLiberateHandler(ByVal SiteNumber As Integer)
-Delegate Sub SiteControlHandler(ByVal SiteNumber As Integer)
-Delegate Sub SiteRemoveHandler(ByVal PanelName As String)
-Delegate Sub AddTokenHandler(ByVal CardUniqueID As String)
-Delegate Sub RemoveTokenHandler(ByVal CardUniqueID As String)
-Delegate Sub HealHandler(ByVal CardUniqueID As String)
-Delegate Sub CardRemovedHandler(ByVal Location As String, ByVal UniqueID As String)
-Delegate Sub SaveGameHandler(ByVal fileName As String)
-Delegate Sub SaveGameMeHandler(ByVal fileName As String)
-Delegate Sub LoadGameHandler(ByVal fileName As String)
-Delegate Sub LoadGameMeHandler(ByVal fileName As String)
-Delegate Sub TwilightResetHandler()
-Delegate Sub ThreatsChangedHandler(ByVal value As Integer)
-Delegate Sub TwilightChangedHandler(ByVal value As Integer)
-Delegate Sub CardsInDeckChangedHandler(ByVal Cards As Integer)
-Delegate Sub CardsInHandChangedHandler(ByVal Cards As Integer)
-Delegate Sub CardPlayedHandler(ByVal CardID As String, ByVal UniqueID As String)
-Delegate Sub SitePlayedHandler(ByVal SiteNumber As String, ByVal SiteID As String)
-Delegate Sub CardMovedHandler(ByVal CardID As String, ByVal Location As String)
-Delegate Sub AddBurdenHandler()
-Delegate Sub AddWoundHandler(ByVal UniqueID As String)
-Delegate Sub RemoveBurdenHandler()
-Delegate Sub GameHandler()
-
-#End Region
-
 #Region "MelvoLinMain"
 
 Public Class fMain
@@ -202,7 +168,7 @@ Public Class fMain
                 Dim oBid As New Count
                 oBid.SetLabel("Bid")
                 Res = oBid.ShowDialog(Me)
-                playMain.Game.Bid = oBid.a
+                playMain.Game.Bid = oBid.Count
                 ' Sent as BID@<n>, e.g. BID@3. It goes before ACCEPT so the peer can record
                 ' the bid before it handles the acceptance.
                 sActn = "BID@" & playMain.Game.Bid

@@ -1,9 +1,3 @@
-Public Enum eType
-    Chat
-    Command
-    SysMsg
-End Enum
-
 Public Enum eSide As Byte
     FellowShip
     Shadow

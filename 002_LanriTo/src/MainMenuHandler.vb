@@ -16,6 +16,15 @@ Public Class MainMenuHandler
 
 #Region " Connection Stuff "
 
+    Public Sub Host()
+        oMain.Server = New Global.Connect.ConnServer
+        oMain.listenerThread = New System.Threading.Thread(AddressOf oMain.Server.DoListen)
+        oMain.listenerThread.IsBackground = True
+        oMain.listenerThread.Start()
+        oMain.playMain.Comm = oMain.Server
+        oMain.Connected = True
+    End Sub
+
     Public Sub Connect()
         Dim dlgConnect As New fConnect
 

@@ -33,6 +33,11 @@ Public Class SplashScreen
     End Sub
 
     'Hosting
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.Opacity = 0
+        Me.Close()
+        oMain.mnuHost.PerformClick()
+    End Sub
     Private Sub Button1_OnMouseOver(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.MouseEnter
         Me.hoverText.Text = "Set up as a server so another player may connect to your pc"
     End Sub
