@@ -39,6 +39,8 @@ Public Class Ui
         For Each f As Form In Application.OpenForms
             If Not _seen.Contains(f) AndAlso f.Visible AndAlso f.Modal Then
                 _seen.Add(f)
+                Dim shown = f
+                AddHandler f.VisibleChanged, Sub() If Not shown.Visible Then _seen.Remove(shown)
                 Texts.Add(TextOf(f))
                 _handlers.Dequeue()(f)
                 Return
@@ -55,14 +57,35 @@ Public Class Ui
                                    Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
     End Sub
 
-    ''' <summary>Lets queued window messages and timers run for a while.</summary>
-    Public Shared Sub Pump(Optional ByVal ms As Integer = 200)
-        Dim until = DateTime.Now.AddMilliseconds(ms)
-        Do While DateTime.Now < until
+    ''' <summary>Answers a file dialog by typing the path and pressing its Open or Save button.</summary>
+    Public Shared Function ChooseFile(ByVal dialog As FileDialog, ByVal path As String) As Action(Of Form)
+        Return Sub(f)
+                   CType(Field(dialog, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = path
+                   CType(Field(dialog, "openSaveButton", GetType(FileDialog)), Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Presses the button with this text on a message box.</summary>
+    Public Shared Function Press(ByVal text As String) As Action(Of Form)
+        Return Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = text).PerformClick()
+    End Function
+
+    ''' <summary>Reads a private field, or the field behind a WithEvents variable.</summary>
+    Public Shared Function Field(ByVal target As Object, ByVal name As String, Optional ByVal type As Type = Nothing) As Object
+        Dim t = If(type, target.GetType())
+        Return If(t.GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance),
+                  t.GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance)).GetValue(target)
+    End Function
+
+    ''' <summary>Lets window messages and timers run until the condition holds, for at most ten seconds.</summary>
+    Public Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim until = DateTime.Now.AddSeconds(10)
+        Do Until condition() OrElse DateTime.Now > until
             Application.DoEvents()
-            Threading.Thread.Sleep(10)
+            Threading.Thread.Sleep(20)
         Loop
-    End Sub
+        Return condition()
+    End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
         _timer.Stop()

@@ -35,7 +35,7 @@ Public Class CardPic
             Dim img As Image
             Dim localImg As String
             localImg = url.Substring(url.LastIndexOf("/"))
-            localImg = localImg.Replace("/", "\")
+            localImg = localImg.Replace("/", System.IO.Path.DirectorySeparatorChar)
             _ImgLocalPath = XmlSettings.Images + localImg
             img = Drawing.Image.FromFile(_ImgLocalPath)
             picCard.Image = img

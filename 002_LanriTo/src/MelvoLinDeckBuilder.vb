@@ -37,7 +37,7 @@ Public Class MelvoLinDeckBuilder
     ''' <summary>
     ''' These are filter fragments that SetCardFilter joins with AND.
     ''' </summary>
-    Private sSideF As String = "", sCardTypeF As String = "", sCulture As String = "", sExpansionF As String = "" 'used to create combined filters
+    Private sSideF As String = "", sCardTypeF As String = "", sCulture As String = "All", sExpansionF As String = "" 'used to create combined filters
     Private msCardUrl As String = ""
     Private _DeckName As String = "", _DeckPath As String = "", _HtmlPath As String = "" 'path and deckname used by other modules
     Private mbFilter As Boolean 'used to help filter clutter
@@ -105,7 +105,7 @@ Public Class MelvoLinDeckBuilder
             ' For "C:\Decks\Rohan.dck" the name is "Rohan". With no dot, the length is negative
             ' and Substring throws. _DeckPath is assigned before this, so it keeps the new path
             ' while _DeckName keeps its old value.
-            iStartPos = FullPath.LastIndexOf("\") + 1
+            iStartPos = FullPath.LastIndexOf(System.IO.Path.DirectorySeparatorChar) + 1
             _DeckName = FullPath.Substring(iStartPos, FullPath.LastIndexOf(".") - iStartPos)
         Catch ex As Exception
             MessageBox.Show("Invalid Path or Filename", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -148,7 +148,7 @@ Public Class MelvoLinDeckBuilder
 
         If _DeckName <> "" Then
             Dim ext As String = _DeckPath.Substring(_DeckPath.LastIndexOf("."), 4)
-            If ext = "htm" Then _HtmlPath = _HtmlPath.Replace(ext, ".xml")
+            If ext = ".htm" Then _DeckPath = _DeckPath.Replace(ext, ".xml")
             ' The current ring and Frodo selections are put into oDeck so that they are written to
             ' the file.
             AddFrodoAndRing()

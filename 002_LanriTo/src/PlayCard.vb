@@ -128,7 +128,7 @@ Public Class PlayCard
             ' For example, ".../x/a.jpg" becomes XmlSettings.Images & "\a.jpg". Href must contain
             ' a "/".
             Dim NetCard As String = Href.Substring(Href.LastIndexOf("/"))
-            NetCard = NetCard.Replace("/", "\")
+            NetCard = NetCard.Replace("/", System.IO.Path.DirectorySeparatorChar)
             Dim LocalCard As String = XmlSettings.Images & NetCard
             Me._Image = System.Drawing.Image.FromFile(LocalCard)
         Catch ex As System.IO.FileNotFoundException

@@ -586,7 +586,7 @@ Public Class XmlSettings
         ' Return a path relative to where the executable app is.
         GetFullPath = System.Reflection.Assembly.GetExecutingAssembly().Location
         GetFullPath = System.IO.Path.GetDirectoryName(GetFullPath)
-        GetFullPath = GetFullPath & "\" & RelPath
+        GetFullPath = System.IO.Path.Combine(GetFullPath, RelPath)
     End Function
 
     Private Shared Function GetConfigFileInfo( _
