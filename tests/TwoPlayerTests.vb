@@ -1,0 +1,103 @@
+Imports System.Windows.Forms
+Imports LanriTo
+Imports Xunit
+
+Public Class TwoPlayerTests
+
+    Private Shared Function Mine(ByVal play As PlayArea, ByVal id As String) As ctrlCard
+        Return play.GameTable.Controls.OfType(Of ctrlCard)().First(Function(c) c.MelvoLinCard.ID = id)
+    End Function
+
+    Private Shared Function Mirror(ByVal play As PlayArea, ByVal card As ctrlCard) As ctrlCard
+        Return play.GameTable.Controls.OfType(Of ctrlCard)().FirstOrDefault(Function(c) c.MelvoLinCard.UniqueID = card.MelvoLinCard.UniqueID)
+    End Function
+
+    Private Shared Function Tokens(ByVal card As ctrlCard) As Integer
+        Return If(card Is Nothing, -1, card.Controls.OfType(Of Token)().Count())
+    End Function
+
+    ''' <summary>Takes the card with this ID from the draw deck through the Search dialog.</summary>
+    Private Shared Function Take(ByVal play As PlayArea, ByVal id As String) As ctrlCard
+        Using New Ui(Sub(f)
+                         Dim s = CType(f, Search)
+                         s.lstCards.SelectedItem = s.lstCards.Items.Cast(Of PlayCard).First(Function(c) c.ID = id)
+                         Ui.Raise(s.lstCards, "OnDoubleClick", EventArgs.Empty)
+                         f.Close()
+                     End Sub)
+            play.mnuDeckSearch.PerformClick()
+        End Using
+        Return Mine(play, id)
+    End Function
+
+    ''' <summary>Host and client windows in one process, with a game started between them.</summary>
+    Friend Shared Sub StartGame(ByRef host As fMain, ByRef guest As fMain, ByRef bids As List(Of String))
+        host = StartupTests.OpenMain()
+        host.UserName = "Ann"
+        host.mnuHost.PerformClick()
+        guest = StartupTests.OpenMain()
+        guest.UserName = "Ben"
+        Using New Ui(Ui.Close)
+            guest.mnuConn.PerformClick()
+        End Using
+        Dim g = guest
+        Assert.True(Ui.WaitFor(Function() g.Text.EndsWith(" Client")))
+        Dim dialogs As New Ui(Ui.Press("Yes"), Ui.ChooseFile(guest.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(1),
+                         Ui.ChooseFile(host.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(3))
+        Dim h = host
+        Using dialogs
+            host.mnuGame.PerformClick()
+            Assert.True(Ui.WaitFor(Function() h.playMain.InGame AndAlso h.playMain.Game.Bid = 3 AndAlso
+                                       g.ctrlChat.rtfChat.Text.Contains("I Bid 1, You bid 3")))
+        End Using
+        bids = dialogs.Texts
+    End Sub
+
+    <Fact>
+    Public Sub GameRequestAcceptBidsAndCardActionsAreMirroredOnTheOpponent()
+        Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
+        StartGame(host, guest, texts)
+        Assert.Equal("Ann requests a Game." & Chr(13) & "Accept?", texts(0))
+        Assert.True(Ui.WaitFor(Function() host.ctrlChat.rtfChat.Text.Contains("I Bid 3, You bid 1")))
+        Assert.Contains("Deck is valid", guest.ctrlChat.rtfChat.Text)
+        Dim a = host.playMain, b = guest.playMain
+
+        a.mnuPlayBearer.PerformClick()
+        a.mnuDraw5.PerformClick()
+        Assert.True(Ui.WaitFor(Function() b.lblOppCards.Text = "Draw:59" AndAlso guest.TwiManager.Controls.Find("lblOppCards", True)(0).Text = "Opp. Hand: 5"))
+        Dim frodo = Mine(a, "1_90")
+        Assert.True(Ui.WaitFor(Function() Mirror(b, frodo) IsNot Nothing AndAlso Mirror(b, Mine(a, "1_95")).AttachedTo Is Mirror(b, frodo)))
+
+        Dim axeman = Take(a, "1_1")
+        Assert.True(Ui.WaitFor(Function() Mirror(b, axeman) IsNot Nothing))
+        axeman.mnuWound.PerformClick()
+        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, axeman)) = 1))
+        axeman.mnuHeal.PerformClick()
+        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, axeman)) = 0))
+        frodo.mnuBurden.PerformClick()
+        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, frodo)) = 1))
+        frodo.mnuRemBurden.PerformClick()
+        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, frodo)) = 0))
+
+        Dim shield = Take(a, "1_6")
+        Assert.True(Ui.WaitFor(Function() Mirror(b, shield) IsNot Nothing))
+        shield.mnuBurden.PerformClick()
+        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, shield)) = 1))
+        shield.mnuAttach.PerformClick()
+        Ui.Raise(If(axeman.Controls.Contains(axeman.picImg), CType(axeman.picImg, Control), axeman), "OnClick", EventArgs.Empty)
+        Assert.Same(axeman, shield.AttachedTo)
+        Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Mirror(b, axeman)))
+        shield.mnuUnattach.PerformClick()
+        Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Nothing))
+        Dim mirrored = Mirror(b, shield)
+        shield.mnuDiscard.PerformClick()
+        Assert.True(Ui.WaitFor(Function() b.pnlOppDiscard.Controls.Contains(mirrored)))
+        mirrored = Mirror(b, axeman)
+        axeman.mnuDead.PerformClick()
+        Assert.True(Ui.WaitFor(Function() b.pnlOppDead.Controls.Contains(mirrored)))
+
+        a.btnMyTurn.PerformClick()
+        Assert.True(Ui.WaitFor(Function() b.btnOppFellow.Text = "Hide Fellowship"))
+        host.Close()
+        guest.Close()
+    End Sub
+End Class
