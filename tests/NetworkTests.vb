@@ -36,48 +36,52 @@ Public Class NetworkTests
     <Fact>
     Public Sub ServerAndClientJoinRefuseADuplicateRelayEveryKindAndStop()
         Dim server = StartServer("Host")
-        Dim atHost As New Heard(server)
-        Dim client As New ConnClient
-        Dim atClient As New Heard(client)
-        client.Connect("127.0.0.1", "Guest")
-        Assert.True(atClient.Has("connected"))
-        Assert.True(atClient.Has("sys:You have joined the chat"))
-        Assert.True(atHost.Has("sys:Guest has joined the chat."))
+        Try
+            Dim atHost As New Heard(server)
+            Dim client As New ConnClient
+            Dim atClient As New Heard(client)
+            client.Connect("127.0.0.1", "Guest")
+            Assert.True(atClient.Has("connected"))
+            Assert.True(atClient.Has("sys:You have joined the chat"))
+            Assert.True(atHost.Has("sys:Guest has joined the chat."))
 
-        For Each name In {"Guest", "Host"}
-            Dim twin As New ConnClient
-            Dim atTwin As New Heard(twin)
-            twin.Connect("127.0.0.1", name)
-            Assert.True(atTwin.Has("sys:Please change your UserName and try again"))
-            Assert.DoesNotContain("connected", atTwin.Lines)
-        Next
+            For Each name In {"Guest", "Host"}
+                Dim twin As New ConnClient
+                Dim atTwin As New Heard(twin)
+                twin.Connect("127.0.0.1", name)
+                Assert.True(atTwin.Has("sys:Please change your UserName and try again"))
+                Assert.DoesNotContain("connected", atTwin.Lines)
+            Next
 
-        client.BroadCast("CHAT", "hello")
-        Assert.True(atHost.Has("msg:Guest:hello"))
-        server.BroadCast("CHAT", "hi")
-        Assert.True(atClient.Has("msg:Host:hi"))
-        client.BroadCast("SYSMSG", "Coin Flip is Tails")
-        Assert.True(atHost.Has("sys:Guest:Coin Flip is Tails"))
-        server.BroadCast("SYSMSG", "Coin Flip is Heads")
-        Assert.True(atClient.Has("sys:Host:Coin Flip is Heads"))
-        client.BroadCast("ACTION", "TWICHANGE@3")
-        Assert.True(atHost.Has("act:TWICHANGE@3"))
-        server.BroadCast("ACTION", "TWIRESET")
-        Assert.True(atClient.Has("act:TWIRESET"))
+            client.BroadCast("CHAT", "hello")
+            Assert.True(atHost.Has("msg:Guest:hello"))
+            server.BroadCast("CHAT", "hi")
+            Assert.True(atClient.Has("msg:Host:hi"))
+            client.BroadCast("SYSMSG", "Coin Flip is Tails")
+            Assert.True(atHost.Has("sys:Guest:Coin Flip is Tails"))
+            server.BroadCast("SYSMSG", "Coin Flip is Heads")
+            Assert.True(atClient.Has("sys:Host:Coin Flip is Heads"))
+            client.BroadCast("ACTION", "TWICHANGE@3")
+            Assert.True(atHost.Has("act:TWICHANGE@3"))
+            server.BroadCast("ACTION", "TWIRESET")
+            Assert.True(atClient.Has("act:TWIRESET"))
 
-        client.BroadCast("DISC", " Disconnected")
-        Assert.True(atHost.Has("sys:Guest has left the chat."))
+            client.BroadCast("DISC", " Disconnected")
+            Assert.True(atHost.Has("sys:Guest has left the chat."))
 
-        Dim second As New ConnClient
-        Dim atSecond As New Heard(second)
-        second.Connect("127.0.0.1", "Guest")
-        Assert.True(atSecond.Has("connected"))
-        File.Delete("MelvoLinErrors.log")
-        server.StopServer()
-        Assert.True(atSecond.Has("sys:Host:You left the chat. Server stopped"))
-        Assert.True(atSecond.Has("disconnected"))
-        Assert.True(Ui.WaitFor(Function() File.Exists("MelvoLinErrors.log")))
-        Assert.Contains("ConnServer.DoListen", File.ReadAllText("MelvoLinErrors.log", Text.Encoding.Unicode))
+            Dim second As New ConnClient
+            Dim atSecond As New Heard(second)
+            second.Connect("127.0.0.1", "Guest")
+            Assert.True(atSecond.Has("connected"))
+            File.Delete("MelvoLinErrors.log")
+            server.StopServer()
+            Assert.True(atSecond.Has("sys:Host:You left the chat. Server stopped"))
+            Assert.True(atSecond.Has("disconnected"))
+            Assert.True(Ui.WaitFor(Function() File.Exists("MelvoLinErrors.log")))
+            Assert.Contains("ConnServer.DoListen", File.ReadAllText("MelvoLinErrors.log", Text.Encoding.Unicode))
+        Finally
+            server.StopServer()
+        End Try
     End Sub
 
     <Fact>
@@ -92,38 +96,41 @@ Public Class NetworkTests
     Public Sub HostingWindowChatsFlipsCoinsAndMirrorsTwilightWithItsPeer()
         Dim main = StartupTests.OpenMain()
         main.mnuHost.PerformClick()
-        Assert.EndsWith(" Server", main.Text)
-        Assert.False(main.mnuHost.Enabled OrElse main.mnuConn.Enabled)
-        Assert.True(main.mnuDisc.Enabled)
-        Thread.Sleep(300)
-        Dim peer As New ConnClient
-        Dim atPeer As New Heard(peer)
-        peer.Connect("127.0.0.1", "Peer")
-        Assert.True(atPeer.Has("connected"))
+        Try
+            Assert.EndsWith(" Server", main.Text)
+            Assert.False(main.mnuHost.Enabled OrElse main.mnuConn.Enabled)
+            Assert.True(main.mnuDisc.Enabled)
+            Thread.Sleep(300)
+            Dim peer As New ConnClient
+            Dim atPeer As New Heard(peer)
+            peer.Connect("127.0.0.1", "Peer")
+            Assert.True(atPeer.Has("connected"))
 
-        peer.BroadCast("CHAT", "hello")
-        Assert.True(Ui.WaitFor(Function() main.ctrlChat.rtfChat.Text.Contains("Peer:hello")))
-        main.ctrlChat.txtInput.Text = "hi there"
-        main.ctrlChat.btnSend.PerformClick()
-        Assert.True(atPeer.Has("msg:" & main.UserName & ":hi there"))
-        Assert.Contains("You: hi there", main.ctrlChat.rtfChat.Text)
-        main.btnFlipCoin.PerformClick()
-        Assert.True(Ui.WaitFor(Function() atPeer.Lines.Any(Function(l) l.StartsWith("sys:" & main.UserName & ":Coin Flip is "))))
+            peer.BroadCast("CHAT", "hello")
+            Assert.True(Ui.WaitFor(Function() main.ctrlChat.rtfChat.Text.Contains("Peer:hello")))
+            main.ctrlChat.txtInput.Text = "hi there"
+            main.ctrlChat.btnSend.PerformClick()
+            Assert.True(atPeer.Has("msg:" & main.UserName & ":hi there"))
+            Assert.Contains("You: hi there", main.ctrlChat.rtfChat.Text)
+            main.btnFlipCoin.PerformClick()
+            Assert.True(Ui.WaitFor(Function() atPeer.Lines.Any(Function(l) l.StartsWith("sys:" & main.UserName & ":Coin Flip is "))))
 
-        peer.BroadCast("ACTION", "TWICHANGE@3")
-        Assert.True(Ui.WaitFor(Function() main.TwiManager.lblCurTwi.Text = "3"))
-        peer.BroadCast("ACTION", "THREATCHANGE@2")
-        Assert.True(Ui.WaitFor(Function() main.TwiManager.lblThreatsOpp.Text = "Threats Opp: 2"))
-        main.TwiManager.btnPlus5.PerformClick()
-        Assert.True(atPeer.Has("act:TWICHANGE@5"))
-        main.TwiManager.btnReset.PerformClick()
-        Assert.True(atPeer.Has("act:TWIRESET"))
+            peer.BroadCast("ACTION", "TWICHANGE@3")
+            Assert.True(Ui.WaitFor(Function() main.TwiManager.lblCurTwi.Text = "3"))
+            peer.BroadCast("ACTION", "THREATCHANGE@2")
+            Assert.True(Ui.WaitFor(Function() main.TwiManager.lblThreatsOpp.Text = "Threats Opp: 2"))
+            main.TwiManager.btnPlus5.PerformClick()
+            Assert.True(atPeer.Has("act:TWICHANGE@5"))
+            main.TwiManager.btnReset.PerformClick()
+            Assert.True(atPeer.Has("act:TWIRESET"))
 
-        main.mnuDisc.PerformClick()
-        Assert.True(atPeer.Has("disconnected"))
-        Assert.False(main.Text.Contains("Server"))
-        Assert.True(main.mnuHost.Enabled)
-        main.Close()
+            main.mnuDisc.PerformClick()
+            Assert.True(atPeer.Has("disconnected"))
+            Assert.False(main.Text.Contains("Server"))
+            Assert.True(main.mnuHost.Enabled)
+        Finally
+            main.Close()
+        End Try
     End Sub
 
     <Fact>
@@ -131,17 +138,21 @@ Public Class NetworkTests
         Dim server = StartServer("Host")
         Dim atHost As New Heard(server)
         Dim main = StartupTests.OpenMain()
-        Using New Ui(Ui.Close)
-            main.mnuConn.PerformClick()
-        End Using
-        Assert.True(atHost.Has("sys:" & main.UserName & " has joined the chat."))
-        Assert.True(Ui.WaitFor(Function() main.Text.EndsWith(" Client")))
-        Assert.True(main.mnuDisc.Enabled)
-        Assert.True(Ui.WaitFor(Function() main.ctrlChat.rtfChat.Text.Contains("You have joined the chat")))
-        main.mnuDisc.PerformClick()
-        Assert.True(atHost.Has("sys:" & main.UserName & " has left the chat."))
-        Assert.True(main.mnuConn.Enabled)
-        server.StopServer()
-        main.Close()
+        Try
+            Using New Ui(Ui.Close)
+                main.mnuConn.PerformClick()
+            End Using
+            Assert.True(atHost.Has("sys:" & main.UserName & " has joined the chat."))
+            Assert.True(Ui.WaitFor(Function() main.Connected))
+            Assert.EndsWith(" Client", main.Text)
+            Assert.True(main.mnuDisc.Enabled)
+            Assert.True(Ui.WaitFor(Function() main.ctrlChat.rtfChat.Text.Contains("You have joined the chat")))
+            main.mnuDisc.PerformClick()
+            Assert.True(atHost.Has("sys:" & main.UserName & " has left the chat."))
+            Assert.True(main.mnuConn.Enabled)
+        Finally
+            server.StopServer()
+            main.Close()
+        End Try
     End Sub
 End Class

@@ -33,71 +33,137 @@ Public Class TwoPlayerTests
     Friend Shared Sub StartGame(ByRef host As fMain, ByRef guest As fMain, ByRef bids As List(Of String))
         host = StartupTests.OpenMain()
         host.UserName = "Ann"
-        host.mnuHost.PerformClick()
-        guest = StartupTests.OpenMain()
-        guest.UserName = "Ben"
-        Using New Ui(Ui.Close)
-            guest.mnuConn.PerformClick()
-        End Using
-        Dim g = guest
-        Assert.True(Ui.WaitFor(Function() g.Text.EndsWith(" Client")))
-        Dim dialogs As New Ui(Ui.Press("Yes"), Ui.ChooseFile(guest.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(1),
-                         Ui.ChooseFile(host.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(3))
-        Dim h = host
-        Using dialogs
-            host.mnuGame.PerformClick()
-            Assert.True(Ui.WaitFor(Function() h.playMain.InGame AndAlso h.playMain.Game.Bid = 3 AndAlso
-                                       g.ctrlChat.rtfChat.Text.Contains("I Bid 1, You bid 3")))
-        End Using
-        bids = dialogs.Texts
+        Try
+            host.mnuHost.PerformClick()
+            guest = StartupTests.OpenMain()
+            guest.UserName = "Ben"
+            Using New Ui(Ui.Close)
+                guest.mnuConn.PerformClick()
+            End Using
+            Dim g = guest
+            Assert.True(Ui.WaitFor(Function() g.Connected))
+            Dim dialogs As New Ui(Ui.Press("Yes"), Ui.ChooseFile(guest.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(1),
+                             Ui.ChooseFile(host.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(3))
+            Dim h = host
+            Using dialogs
+                host.mnuGame.PerformClick()
+                Assert.True(Ui.WaitFor(Function() h.playMain.InGame AndAlso h.playMain.Game.OppBid = 1 AndAlso g.playMain.Game.OppBid = 3))
+            End Using
+            bids = dialogs.Texts
+        Catch
+            host.Close()
+            If guest IsNot Nothing Then guest.Close()
+            Throw
+        End Try
     End Sub
 
     <Fact>
     Public Sub GameRequestAcceptBidsAndCardActionsAreMirroredOnTheOpponent()
         Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
         StartGame(host, guest, texts)
-        Assert.Equal("Ann requests a Game." & Chr(13) & "Accept?", texts(0))
-        Assert.True(Ui.WaitFor(Function() host.ctrlChat.rtfChat.Text.Contains("I Bid 3, You bid 1")))
-        Assert.Contains("Deck is valid", guest.ctrlChat.rtfChat.Text)
-        Dim a = host.playMain, b = guest.playMain
+        Try
+            Assert.Equal("Ann requests a Game." & Chr(13) & "Accept?", texts(0))
+            Assert.True(Ui.WaitFor(Function() host.ctrlChat.rtfChat.Text.Contains("I Bid 3, You bid 1")))
+            Assert.Contains("Deck is valid", guest.ctrlChat.rtfChat.Text)
+            Dim a = host.playMain, b = guest.playMain
 
-        a.mnuPlayBearer.PerformClick()
-        a.mnuDraw5.PerformClick()
-        Assert.True(Ui.WaitFor(Function() b.lblOppCards.Text = "Draw:59" AndAlso guest.TwiManager.Controls.Find("lblOppCards", True)(0).Text = "Opp. Hand: 5"))
-        Dim frodo = Mine(a, "1_90")
-        Assert.True(Ui.WaitFor(Function() Mirror(b, frodo) IsNot Nothing AndAlso Mirror(b, Mine(a, "1_95")).AttachedTo Is Mirror(b, frodo)))
+            a.mnuPlayBearer.PerformClick()
+            a.mnuDraw5.PerformClick()
+            Assert.True(Ui.WaitFor(Function() b.lblOppCards.Text = "Draw:59" AndAlso guest.TwiManager.Controls.Find("lblOppCards", True)(0).Text = "Opp. Hand: 5"))
+            Dim frodo = Mine(a, "1_90")
+            Assert.True(Ui.WaitFor(Function() Mirror(b, frodo) IsNot Nothing AndAlso Mirror(b, Mine(a, "1_95")).AttachedTo Is Mirror(b, frodo)))
 
-        Dim axeman = Take(a, "1_1")
-        Assert.True(Ui.WaitFor(Function() Mirror(b, axeman) IsNot Nothing))
-        axeman.mnuWound.PerformClick()
-        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, axeman)) = 1))
-        axeman.mnuHeal.PerformClick()
-        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, axeman)) = 0))
-        frodo.mnuBurden.PerformClick()
-        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, frodo)) = 1))
-        frodo.mnuRemBurden.PerformClick()
-        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, frodo)) = 0))
+            Dim axeman = Take(a, "1_1")
+            Assert.True(Ui.WaitFor(Function() Mirror(b, axeman) IsNot Nothing))
+            axeman.mnuWound.PerformClick()
+            Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, axeman)) = 1))
+            axeman.mnuHeal.PerformClick()
+            Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, axeman)) = 0))
+            frodo.mnuBurden.PerformClick()
+            Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, frodo)) = 1))
+            frodo.mnuRemBurden.PerformClick()
+            Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, frodo)) = 0))
 
-        Dim shield = Take(a, "1_6")
-        Assert.True(Ui.WaitFor(Function() Mirror(b, shield) IsNot Nothing))
-        shield.mnuBurden.PerformClick()
-        Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, shield)) = 1))
-        shield.mnuAttach.PerformClick()
-        Ui.Raise(If(axeman.Controls.Contains(axeman.picImg), CType(axeman.picImg, Control), axeman), "OnClick", EventArgs.Empty)
-        Assert.Same(axeman, shield.AttachedTo)
-        Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Mirror(b, axeman)))
-        shield.mnuUnattach.PerformClick()
-        Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Nothing))
-        Dim mirrored = Mirror(b, shield)
-        shield.mnuDiscard.PerformClick()
-        Assert.True(Ui.WaitFor(Function() b.pnlOppDiscard.Controls.Contains(mirrored)))
-        mirrored = Mirror(b, axeman)
-        axeman.mnuDead.PerformClick()
-        Assert.True(Ui.WaitFor(Function() b.pnlOppDead.Controls.Contains(mirrored)))
+            Dim shield = Take(a, "1_6")
+            Assert.True(Ui.WaitFor(Function() Mirror(b, shield) IsNot Nothing))
+            shield.mnuBurden.PerformClick()
+            Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, shield)) = 1))
+            shield.mnuAttach.PerformClick()
+            Ui.Raise(If(axeman.Controls.Contains(axeman.picImg), CType(axeman.picImg, Control), axeman), "OnClick", EventArgs.Empty)
+            Assert.Same(axeman, shield.AttachedTo)
+            Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Mirror(b, axeman)))
+            shield.mnuUnattach.PerformClick()
+            Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Nothing))
+            Dim mirrored = Mirror(b, shield)
+            shield.mnuDiscard.PerformClick()
+            Assert.True(Ui.WaitFor(Function() b.pnlOppDiscard.Controls.Contains(mirrored)))
+            mirrored = Mirror(b, axeman)
+            axeman.mnuDead.PerformClick()
+            Assert.True(Ui.WaitFor(Function() b.pnlOppDead.Controls.Contains(mirrored)))
 
-        a.btnMyTurn.PerformClick()
-        Assert.True(Ui.WaitFor(Function() b.btnOppFellow.Text = "Hide Fellowship"))
-        host.Close()
-        guest.Close()
+            a.btnMyTurn.PerformClick()
+            Assert.True(Ui.WaitFor(Function() b.btnOppFellow.Text = "Hide Fellowship"))
+        Finally
+            host.Close()
+            guest.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SitesArePlayedFromTheSiteMenuAndMovedControlledLiberatedAndRemovedOnBothTables()
+        Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
+        StartGame(host, guest, texts)
+        Try
+            Dim a = host.playMain, b = guest.playMain
+            Ui.WithMenu(a.flySites, Sub() Ui.Raise(a.Site_3, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)))
+            Assert.Equal("Play to Site_3", a.mnuSites.Text)
+            Assert.Equal("Elf Haven : Sanctuary. Heal up to five wounds at the start of your turn here.", a.mnuSite3.Text)
+            a.mnuSite3.PerformClick()
+            Dim site = CType(a.Site_3.Controls(0), ctrlCard)
+            Assert.Equal("1_22", site.MelvoLinCard.ID)
+            Assert.True(Ui.WaitFor(Function() b.Site_3.Controls.Count = 1))
+            Dim theirs = CType(b.Site_3.Controls(0), ctrlCard)
+            Assert.Equal("1_22", theirs.MelvoLinCard.ID)
+
+            site.mnuMove.PerformClick()
+            Assert.Equal(3, a.MySite)
+            Assert.True(Ui.WaitFor(Function() b.OppSite = 3))
+            site.mnuControl.PerformClick()
+            Assert.NotNull(site.SiteCont)
+            Assert.True(Ui.WaitFor(Function() theirs.SiteCont IsNot Nothing))
+            site.mnuLiberate.PerformClick()
+            Assert.Null(site.SiteCont)
+            Assert.True(Ui.WaitFor(Function() theirs.SiteCont Is Nothing))
+            site.mnuRemove.PerformClick()
+            Assert.Empty(a.Site_3.Controls)
+            Assert.True(Ui.WaitFor(Function() b.Site_3.Controls.Count = 0))
+
+            a.mnuItemFill.PerformClick()
+            Assert.Equal(9, a.Game.SiteStack.Count)
+            Using New Ui(Sub(f)
+                             Dim s = CType(f, SiteStack)
+                             s.lstSites.SelectedIndex = 0
+                             s.btnRemove.PerformClick()
+                             f.Close()
+                         End Sub)
+                a.mnuItemRemoveSite.PerformClick()
+            End Using
+            Assert.Equal(8, a.Game.SiteStack.Count)
+            a.mnuItemRevealRandom.PerformClick()
+            Assert.True(Ui.WaitFor(Function() guest.ctrlChat.rtfChat.Text.Contains("Randomly Reveals ")))
+
+            Dim shown As String() = Nothing
+            Using New Ui(GameTests.Bid(2), Sub(f)
+                                               shown = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
+                                               f.Close()
+                                           End Sub)
+                a.mnuShowTop.PerformClick()
+                Assert.True(Ui.WaitFor(Function() shown IsNot Nothing))
+            End Using
+            Assert.Equal({a.Game.DrawDeck(0).ID, a.Game.DrawDeck(1).ID}, shown)
+        Finally
+            host.Close()
+            guest.Close()
+        End Try
     End Sub
 End Class

@@ -34,7 +34,13 @@ Public Class Ui
         Return CStr(fld.GetValue(f))
     End Function
 
+    Private _done As Boolean
+
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs) Handles _timer.Tick
+        If _done Then
+            _timer.Stop()
+            Return
+        End If
         If _handlers.Count = 0 Then Return
         For Each f As Form In Application.OpenForms
             If Not _seen.Contains(f) AndAlso f.Visible AndAlso f.Modal Then
@@ -42,7 +48,9 @@ Public Class Ui
                 Dim shown = f
                 AddHandler f.VisibleChanged, Sub() If Not shown.Visible Then _seen.Remove(shown)
                 Texts.Add(TextOf(f))
-                _handlers.Dequeue()(f)
+                Dim handler = _handlers.Dequeue()
+                ' A dialog that a network thread opened is answered on that thread.
+                If f.InvokeRequired Then f.BeginInvoke(New Action(Sub() handler(shown))) Else handler(f)
                 Return
             End If
         Next
@@ -87,8 +95,17 @@ Public Class Ui
         Return condition()
     End Function
 
+    ''' <summary>Runs an action that pops up a context menu, and closes the menu once it shows.</summary>
+    Public Shared Sub WithMenu(ByVal menu As ContextMenu, ByVal action As Action)
+        Dim hide = GetType(ContextMenu).GetMethod("Hide", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim t As New Threading.Timer(Sub(state) hide.Invoke(menu, Nothing), Nothing, 300, 300)
+        action()
+        t.Dispose()
+    End Sub
+
+    ''' <summary>The timer stops itself on its next tick: Mono fails when a timer is stopped from outside
+    ''' while its tick is due.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        _timer.Stop()
-        _timer.Dispose()
+        _done = True
     End Sub
 End Class

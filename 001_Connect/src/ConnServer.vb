@@ -33,8 +33,7 @@ Public Class ConnServer
             listener = New TcpListener(IPAddress.Any, PORT_NUM)
             listener.Start()
             Do While True
-                Dim client As New UserConnection(listener.AcceptTcpClient)
-                AddHandler client.LineReceived, AddressOf OnLineReceived
+                Dim client As New UserConnection(listener.AcceptTcpClient, AddressOf OnLineReceived)
             Loop
 
         Catch ex As Exception

@@ -11,7 +11,9 @@ Public Class UserConnection
     Private CmdTxt As New StringBuilder
     Public Event LineReceived(ByVal sender As UserConnection, ByVal Data As String)
 
-    Public Sub New(ByVal client As TcpClient)
+    Public Sub New(ByVal client As TcpClient, ByVal onLine As LineReceivedEventHandler)
+        ' The handler is attached before the first read, so a line that is already waiting is not lost.
+        AddHandler LineReceived, onLine
         Me.client = client
         Me.client.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf StreamReceiver, Nothing)
     End Sub

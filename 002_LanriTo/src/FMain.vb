@@ -258,8 +258,12 @@ Public Class fMain
     End Sub
 
     Private Sub CLient_GotConnected() Handles CLient.GotConnected
-        Me.Connected = True
-        SetText()
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf CLient_GotConnected))
+        Else
+            Me.Connected = True
+            SetText()
+        End If
     End Sub
 
     ''' <summary>
