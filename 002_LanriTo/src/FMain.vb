@@ -354,11 +354,11 @@ Public Class fMain
             If res = DialogResult.OK Then
                 Try
                     sFile = dlgLoadGame.FileName
-                    ' Takes the text between the last backslash and the last dot, e.g.
+                    ' Takes the text between the last path separator and the last dot, e.g.
                     ' "C:\save\match1.sds" -> "match1". Only this base name is sent; the peer
                     ' resolves it to its own file.
-                    Dim i As Integer = sFile.LastIndexOf("\") + 1
-                    ' If there is no dot after the last backslash, the length is negative and
+                    Dim i As Integer = sFile.LastIndexOf(System.IO.Path.DirectorySeparatorChar) + 1
+                    ' If there is no dot after the last separator, the length is negative and
                     ' Substring throws. The Catch below then reports an invalid path.
                     sShortFile = sFile.Substring(i, sFile.LastIndexOf(".") - i)
                     sActn = "LOADME@" & sShortFile

@@ -528,6 +528,7 @@ Public Class MainMenuHandler
 
             ' The stacks are cleared and refilled from the save, replacing whatever
             ' Game.LoadGame put in them.
+            oMain.TwiManager.ChangeTwilight(LoadGame.Twilight)
             oMain.playMain.Game.SiteStack.Clear()
             oMain.playMain.Game.FullSiteStack.Clear()
             Dim sItem As String
