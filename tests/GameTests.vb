@@ -102,4 +102,26 @@ Public Class GameTests
         Assert.Equal(3, Cards(play.GameTable.Controls).Length)
         main.Close()
     End Sub
+
+    <Fact>
+    Public Sub GetImageDownloadsTheCardPictureAndTheCardViewerShowsIt()
+        Dim kept = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "images", "cards", "1_90.jpg")
+        File.Delete(kept)
+        Dim main = StartAlone()
+        main.playMain.mnuPlayBearer.PerformClick()
+        Dim frodo = main.playMain.GameTable.Controls.OfType(Of ctrlCard)().First(Function(c) c.MelvoLinCard.ID = "1_90")
+        Assert.False(frodo.Controls.Contains(frodo.picImg))
+        frodo.btnDownload.PerformClick()
+        Assert.True(Ui.WaitFor(Function() frodo.Controls.Contains(frodo.picImg)))
+        Assert.NotNull(frodo.picImg.Image)
+        Assert.True(File.Exists(kept))
+        main.mnuCardView.PerformClick()
+        Ui.Raise(frodo.picImg, "OnMouseHover", EventArgs.Empty)
+        Dim viewer = Application.OpenForms.OfType(Of CardPic)().Single()
+        Assert.NotNull(viewer.picCard.Image)
+        Assert.Same(frodo.Image, viewer.picCard.Image)
+        main.mnuCardView.PerformClick()
+        Assert.Empty(Application.OpenForms.OfType(Of CardPic)())
+        main.Close()
+    End Sub
 End Class

@@ -1308,7 +1308,7 @@ Public Class ctrlCard
                 ' The file name is the last URL segment with its slash turned into a backslash, so
                 ' ".../abc.jpg" is saved as Images & "\abc.jpg".
                 szFileName = _Card.Href.Substring(_Card.Href.LastIndexOf("/"))
-                szFileName = szFileName.Replace("/", "\")
+                szFileName = szFileName.Replace("/", System.IO.Path.DirectorySeparatorChar)
 
                 szFile = XmlSettings.Images & szFileName
                 newImg = Image.FromStream(stream)
