@@ -17,7 +17,7 @@ Public Class TwoPlayerTests
     End Function
 
     ''' <summary>Takes the card with this ID from the draw deck through the Search dialog.</summary>
-    Private Shared Function Take(ByVal play As PlayArea, ByVal id As String) As ctrlCard
+    Friend Shared Function Take(ByVal play As PlayArea, ByVal id As String) As ctrlCard
         Using New Ui(Sub(f)
                          Dim s = CType(f, Search)
                          s.lstCards.SelectedItem = s.lstCards.Items.Cast(Of PlayCard).First(Function(c) c.ID = id)
