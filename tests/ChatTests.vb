@@ -1,0 +1,29 @@
+Imports System.Windows.Forms
+Imports LanriTo
+Imports Xunit
+
+Public Class ChatTests
+
+    <Fact>
+    Public Sub EnterAndMacroKeysSendAndThePanelExpandsGrowsShrinksAndReduces()
+        Dim main = StartupTests.OpenMain()
+        Dim chat = main.ctrlChat
+        chat.txtInput.Text = "hello"
+        Ui.Raise(chat.txtInput, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Ui.Raise(chat.txtInput, "OnKeyDown", New KeyEventArgs(Keys.F9))
+        Assert.Contains("You: hello" & vbLf & "You: " & XmlSettings.F9, chat.rtfChat.Text.Replace(vbCr, ""))
+        Assert.Equal("", chat.txtInput.Text)
+
+        chat.Button1.PerformClick()
+        Dim panel = chat.Parent
+        Assert.Same(main.pnlExpandedChat, panel)
+        Dim height = panel.Height
+        chat.btnBigger.PerformClick()
+        Assert.Equal(height + 20, panel.Height)
+        chat.btnShorter.PerformClick()
+        Assert.Equal(height, panel.Height)
+        chat.btnReduce.PerformClick()
+        Assert.Same(main.pnlChat, chat.Parent)
+        main.Close()
+    End Sub
+End Class
