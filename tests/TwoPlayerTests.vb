@@ -12,6 +12,11 @@ Public Class TwoPlayerTests
         Return play.GameTable.Controls.OfType(Of ctrlCard)().FirstOrDefault(Function(c) c.MelvoLinCard.UniqueID = card.MelvoLinCard.UniqueID)
     End Function
 
+    ''' <summary>The control that takes a card's mouse: its picture when it has one.</summary>
+    Private Shared Function Surface(ByVal card As ctrlCard) As Control
+        Return If(card.Controls.Contains(card.picImg), CType(card.picImg, Control), card)
+    End Function
+
     Private Shared Function Tokens(ByVal card As ctrlCard) As Integer
         Return If(card Is Nothing, -1, card.Controls.OfType(Of Token)().Count())
     End Function
@@ -89,7 +94,7 @@ Public Class TwoPlayerTests
             shield.mnuBurden.PerformClick()
             Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, shield)) = 1))
             shield.mnuAttach.PerformClick()
-            Ui.Raise(If(axeman.Controls.Contains(axeman.picImg), CType(axeman.picImg, Control), axeman), "OnClick", EventArgs.Empty)
+            Ui.Raise(Surface(axeman), "OnClick", EventArgs.Empty)
             Assert.Same(axeman, shield.AttachedTo)
             Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Mirror(b, axeman)))
             shield.mnuUnattach.PerformClick()
@@ -161,6 +166,53 @@ Public Class TwoPlayerTests
                 Assert.True(Ui.WaitFor(Function() shown IsNot Nothing))
             End Using
             Assert.Equal({a.Game.DrawDeck(0).ID, a.Game.DrawDeck(1).ID}, shown)
+        Finally
+            host.Close()
+            guest.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DraggingSendingToHandOrDeckAndShowingTheHandAreSeenByTheOpponent()
+        Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
+        StartGame(host, guest, texts)
+        Try
+            Dim a = host.playMain, b = guest.playMain
+            Dim archer = Take(a, "1_2")
+            Dim guard = Take(a, "1_4")
+            Dim ranger = Take(a, "1_3")
+            Assert.True(Ui.WaitFor(Function() Mirror(b, ranger) IsNot Nothing))
+            Dim surface = TwoPlayerTests.Surface(archer)
+            Ui.Raise(surface, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+            Ui.Raise(surface, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 45, 25, 0))
+            Ui.Raise(surface, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 45, 25, 0))
+            Dim there = Mirror(b, archer), was = there.Location
+            Assert.True(Ui.WaitFor(Function() there.Location <> was))
+
+            archer.mnuHand.PerformClick()
+            Assert.Contains(archer, a.Hand.OfType(Of ctrlCard)())
+            Assert.True(Ui.WaitFor(Function() Mirror(b, archer) Is Nothing AndAlso
+                                       guest.TwiManager.Controls.Find("lblOppCards", True)(0).Text = "Opp. Hand: 1"))
+            guard.mnuDeckTop.PerformClick()
+            Assert.Same(guard.MelvoLinCard, a.Game.DrawDeck(0))
+            ranger.mnuDeckBottom.PerformClick()
+            Assert.Same(ranger.MelvoLinCard, a.Game.DrawDeck(a.Game.DrawDeck.Count - 1))
+            Assert.True(Ui.WaitFor(Function() Mirror(b, guard) Is Nothing AndAlso Mirror(b, ranger) Is Nothing AndAlso b.lblOppCards.Text = "Draw:" & a.Game.DrawDeck.Count))
+
+            Dim shown As String() = Nothing
+            Using New Ui(Sub(f)
+                             shown = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
+                             f.Close()
+                         End Sub)
+                a.mnuShowHand.PerformClick()
+                Assert.True(Ui.WaitFor(Function() shown IsNot Nothing))
+            End Using
+            Assert.Equal({"1_2"}, shown)
+
+            a.btnMyTurn.PerformClick()
+            Assert.True(Ui.WaitFor(Function() b.btnMyFellow.Text = "Show Fellowship"))
+            b.btnMyFellow.PerformClick()
+            Assert.Equal("Hide Fellowship", b.btnMyFellow.Text)
         Finally
             host.Close()
             guest.Close()
