@@ -125,8 +125,8 @@ Public Class PlayCard
     Private Sub GetImage(ByVal Href As String)
         Try
             ' Only the part from the last "/" is kept and looked up in the local images folder.
-            ' For example, ".../x/a.jpg" becomes XmlSettings.Images & "\a.jpg". Href must contain
-            ' a "/".
+            ' For example, ".../x/a.jpg" becomes XmlSettings.Images & "\a.jpg" on Windows, the slash
+            ' turned into the platform's path separator. Href must contain a "/".
             Dim NetCard As String = Href.Substring(Href.LastIndexOf("/"))
             NetCard = NetCard.Replace("/", System.IO.Path.DirectorySeparatorChar)
             Dim LocalCard As String = XmlSettings.Images & NetCard

@@ -1305,8 +1305,8 @@ Public Class ctrlCard
                 Dim szFileName As String
                 Dim szFile As String
 
-                ' The file name is the last URL segment with its slash turned into a backslash, so
-                ' ".../abc.jpg" is saved as Images & "\abc.jpg".
+                ' The file name is the last URL segment with its slash turned into the platform's path
+                ' separator, so ".../abc.jpg" is saved as Images & "\abc.jpg" on Windows.
                 szFileName = _Card.Href.Substring(_Card.Href.LastIndexOf("/"))
                 szFileName = szFileName.Replace("/", System.IO.Path.DirectorySeparatorChar)
 
