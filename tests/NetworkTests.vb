@@ -8,7 +8,7 @@ Imports Xunit
 Public Class NetworkTests
 
     ''' <summary>Everything one connection end reports, as "kind:text" lines.</summary>
-    Private Class Heard
+    Friend Class Heard
         Public ReadOnly Lines As New ConcurrentQueue(Of String)
         Public Sub New(ByVal c As IConnect)
             AddHandler c.GotMessage, Sub(m) Lines.Enqueue("msg:" & m)

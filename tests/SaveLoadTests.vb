@@ -49,9 +49,7 @@ Public Class SaveLoadTests
 
     <Fact>
     Public Sub AConnectedGameSavedOnBothSidesLoadsBackOnBoth()
-        Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
-        TwoPlayerTests.StartGame(host, guest, texts)
-        Try
+        TwoPlayerTests.WithGame(Sub(host, guest, texts)
             Dim a = host.playMain, b = guest.playMain
             a.mnuPlayBearer.PerformClick()
             a.mnuDraw5.PerformClick()
@@ -91,10 +89,7 @@ Public Class SaveLoadTests
                 Assert.True(Ui.WaitFor(Function() Table(host).SequenceEqual(hostBefore) AndAlso Table(guest).SequenceEqual(hostBefore)))
             End Using
             Assert.Equal(hostBefore, Table(host))
-        Finally
-            host.Close()
-            guest.Close()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>

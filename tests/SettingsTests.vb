@@ -94,17 +94,14 @@ Public Class SettingsTests
         Try
             Threading.Thread.Sleep(300)
             Dim peer As New ConnClient
-            Dim heard As New Concurrent.ConcurrentQueue(Of String)
-            AddHandler peer.GotAction, Sub(a) heard.Enqueue(a)
-            AddHandler peer.GotMessage, Sub(m) heard.Enqueue(m)
-            AddHandler peer.GotConnected, Sub() heard.Enqueue("joined")
+            Dim heard As New NetworkTests.Heard(peer)
             peer.Connect("127.0.0.1", "Peer")
-            Assert.True(Ui.WaitFor(Function() heard.Contains("joined")))
+            Assert.True(heard.Has("connected"))
             main.ctrlChat.txtInput.Text = "hello"
             main.ctrlChat.btnSend.PerformClick()
-            Assert.True(Ui.WaitFor(Function() heard.Contains("Zed:hello")))
+            Assert.True(heard.Has("msg:Zed:hello"))
             main.mnuGame.PerformClick()
-            Assert.True(Ui.WaitFor(Function() heard.Contains("GAME@Zed")))
+            Assert.True(heard.Has("act:GAME@Zed"))
         Finally
             main.Close()
         End Try

@@ -34,9 +34,10 @@ Public Class TwoPlayerTests
         Return Mine(play, id)
     End Function
 
-    ''' <summary>Host and client windows in one process, with a game started between them.</summary>
-    Friend Shared Sub StartGame(ByRef host As fMain, ByRef guest As fMain, ByRef bids As List(Of String))
-        host = StartupTests.OpenMain()
+    ''' <summary>Starts a game between a host and a client window in one process, runs the test on it
+    ''' (host, guest and the texts of the dialogs answered on the way), then closes both windows.</summary>
+    Friend Shared Sub WithGame(ByVal test As Action(Of fMain, fMain, List(Of String)))
+        Dim host = StartupTests.OpenMain(), guest As fMain = Nothing
         host.UserName = "Ann"
         Try
             host.mnuHost.PerformClick()
@@ -45,28 +46,23 @@ Public Class TwoPlayerTests
             Using New Ui(Ui.Close)
                 guest.mnuConn.PerformClick()
             End Using
-            Dim g = guest
-            Assert.True(Ui.WaitFor(Function() g.Connected))
+            Assert.True(Ui.WaitFor(Function() guest.Connected))
             Dim dialogs As New Ui(Ui.Press("Yes"), Ui.ChooseFile(guest.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(1),
                              Ui.ChooseFile(host.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(3))
-            Dim h = host
             Using dialogs
                 host.mnuGame.PerformClick()
-                Assert.True(Ui.WaitFor(Function() h.playMain.InGame AndAlso h.playMain.Game.OppBid = 1 AndAlso g.playMain.Game.OppBid = 3))
+                Assert.True(Ui.WaitFor(Function() host.playMain.InGame AndAlso host.playMain.Game.OppBid = 1 AndAlso guest.playMain.Game.OppBid = 3))
             End Using
-            bids = dialogs.Texts
-        Catch
+            test(host, guest, dialogs.Texts)
+        Finally
             host.Close()
             If guest IsNot Nothing Then guest.Close()
-            Throw
         End Try
     End Sub
 
     <Fact>
     Public Sub GameRequestAcceptBidsAndCardActionsAreMirroredOnTheOpponent()
-        Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
-        StartGame(host, guest, texts)
-        Try
+        WithGame(Sub(host, guest, texts)
             Assert.Equal("Ann requests a Game." & Chr(13) & "Accept?", texts(0))
             Assert.True(Ui.WaitFor(Function() host.ctrlChat.rtfChat.Text.Contains("I Bid 3, You bid 1")))
             Assert.Contains("Deck is valid", guest.ctrlChat.rtfChat.Text)
@@ -108,17 +104,12 @@ Public Class TwoPlayerTests
 
             a.btnMyTurn.PerformClick()
             Assert.True(Ui.WaitFor(Function() b.btnOppFellow.Text = "Hide Fellowship"))
-        Finally
-            host.Close()
-            guest.Close()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub SitesArePlayedFromTheSiteMenuAndMovedControlledLiberatedAndRemovedOnBothTables()
-        Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
-        StartGame(host, guest, texts)
-        Try
+        WithGame(Sub(host, guest, texts)
             Dim a = host.playMain, b = guest.playMain
             Ui.WithMenu(a.flySites, Sub() Ui.Raise(a.Site_3, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)))
             Assert.Equal("Play to Site_3", a.mnuSites.Text)
@@ -166,17 +157,12 @@ Public Class TwoPlayerTests
                 Assert.True(Ui.WaitFor(Function() shown IsNot Nothing))
             End Using
             Assert.Equal({a.Game.DrawDeck(0).ID, a.Game.DrawDeck(1).ID}, shown)
-        Finally
-            host.Close()
-            guest.Close()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub DraggingSendingToHandOrDeckAndShowingTheHandAreSeenByTheOpponent()
-        Dim host As fMain = Nothing, guest As fMain = Nothing, texts As List(Of String) = Nothing
-        StartGame(host, guest, texts)
-        Try
+        WithGame(Sub(host, guest, texts)
             Dim a = host.playMain, b = guest.playMain
             Dim archer = Take(a, "1_2")
             Dim guard = Take(a, "1_4")
@@ -213,9 +199,6 @@ Public Class TwoPlayerTests
             Assert.True(Ui.WaitFor(Function() b.btnMyFellow.Text = "Show Fellowship"))
             b.btnMyFellow.PerformClick()
             Assert.Equal("Hide Fellowship", b.btnMyFellow.Text)
-        Finally
-            host.Close()
-            guest.Close()
-        End Try
+        End Sub)
     End Sub
 End Class
