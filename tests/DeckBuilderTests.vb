@@ -107,7 +107,18 @@ Public Class DeckBuilderTests
     End Sub
 
     <Fact>
-    Public Sub AddingCountsCopiesUpToFourAndRefusesATenthOrDuplicateSiteAndRemovingLowersIt()
+    Public Sub CombineAfterACardTypeFilterKeepsItsOrsTogether()
+        b.lstCardTypes.SetItemChecked(b.lstCardTypes.Items.IndexOf("Companion"), False)
+        b.chkCombine.Checked = True
+        b.txtFind.Text = "an"
+        Assert.Equal({"Woodland Blessing", "White Hand Tracker", "Shadowed Horseman"}, Lines(b.lstCards))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AddingCountsCopiesUpToFourAndRefusesFrodoRingATenthOrDuplicateSiteAndRemovingLowersIt()
+        Add("2_90", "1_95")
+        Assert.Empty(b.lstFellowShip.Items)
         Add("1_1", "1_1", "1_1", "1_1", "1_1", "1_10", "1_11")
         Assert.Equal({"4x Dwarven Axeman"}, Lines(b.lstFellowShip))
         Assert.Equal("4", b.lblFellowShip.Text)
@@ -136,10 +147,12 @@ Public Class DeckBuilderTests
     Public Sub SaveAsAsksForAnIllegalDeckAndKeepsRingFrodoAndNotesThatOpenRestores()
         Add("1_1")
         Dim deck = Path.Combine(dir, "small.dck")
-        Dim ui As New Ui(Ui.Press("Cancel"), Ui.Press("OK"), Ui.ChooseFile(b.dlgSave, deck))
+        Dim ui As New Ui(Ui.Press("Cancel"), Ui.Press("OK"), Ui.Close, Ui.Press("OK"), Ui.ChooseFile(b.dlgSave, deck))
         Using ui
             form.mnuSaveAs.PerformClick()
+            form.mnuSaveAs.PerformClick()
             Assert.False(File.Exists(deck))
+            Assert.Equal("DeckBuilder - No name(*)", form.Text)
             b.cboRing.SelectedValue = "2_95"
             b.cboFrodo.SelectedValue = "2_90"
             form.mnuSaveAs.PerformClick()
@@ -160,6 +173,7 @@ Public Class DeckBuilderTests
 
         form.mnuNew.PerformClick()
         Assert.Empty(b.lstFellowShip.Items)
+        Assert.Equal("0", b.lblFellowShip.Text)
         Assert.Equal("DeckBuilder - No name(*)", form.Text)
         Assert.Equal("1_95", b.cboRing.SelectedValue)
         Using New Ui(Ui.ChooseFile(b.dlgOpen, deck))
@@ -193,6 +207,7 @@ Public Class DeckBuilderTests
         End Using
         Assert.Contains("1x Elven Archer", Lines(b.lstFellowShip))
         Assert.Contains("4x Dwarven Axeman", Lines(b.lstFellowShip))
+        Assert.Equal("29", b.lblFellowShip.Text)
         Assert.Equal(10, b.lstSites.Items.Count)
         CloseUnsaved()
     End Sub
@@ -209,6 +224,11 @@ Public Class DeckBuilderTests
         Assert.True(Ui.WaitFor(Function() pic.stpMain.Text = "Download Complete"), pic.stpMain.Text)
         Assert.NotNull(pic.picCard.Image)
         Assert.True(File.Exists(kept))
+        Ui.Raise(pic, "OnKeyDown", New KeyEventArgs(Keys.F5))
+        Assert.False(form.mnuVCard.Checked)
+        b.lstCards.SelectedValue = "1_1"
+        Assert.Null(b.CardPic)
+        form.mnuVCard.PerformClick()
         form.mnuVCard.PerformClick()
         Assert.Null(b.CardPic)
         form.Close()

@@ -295,6 +295,7 @@ Public Class MelvoLinDeckBuilder
         dtDeck.Clear()
         cboFrodo.SelectedIndex = 0
         cboRing.SelectedIndex = 0
+        GetCardCount()
         OnDeckNameChanged()
     End Sub
     Private Sub GetCardCount()
@@ -575,11 +576,10 @@ Public Class MelvoLinDeckBuilder
                 canAlter = True
             End If
             If sCardTypeF.Length > 0 Then
-                ' The card type clause gets parentheses only when it follows another clause, so
-                ' its ORs do not bind to the earlier AND.
-                If canAlter Then sFilter += " AND ("
-                sFilter += sCardTypeF
-                If canAlter Then sFilter += ")"
+                ' The card type clause keeps its ORs in parentheses, so they do not bind to an AND.
+                If canAlter Then sFilter += " AND "
+                sFilter = sFilter + "(" + sCardTypeF + ")"
+                canAlter = True
             End If
             If chkCombine.Checked Then
                 If canAlter Then sFilter += " AND "
@@ -657,9 +657,9 @@ Public Class MelvoLinDeckBuilder
                 dcNew("Name") = tmpCard.Name
                 dcNew("Side") = tmpCard.Side
                 dcNew("CardType") = tmpCard.CardType
+                dtDeck.Rows.Add(dcNew)
                 oDeck.Cards.Add(tmpCard)
                 dcNew("Quant") = tmpCard.Quantity
-                dtDeck.Rows.Add(dcNew)
             Catch
             End Try
         Next
@@ -771,6 +771,8 @@ Public Class MelvoLinDeckBuilder
                         add = True
                         MessageBox.Show("Duplicate Sites are not allowed, please choose another")
                     End If
+                Case Else
+                    add = True
             End Select
             If Not add Then
                 card = oDeck.Cards(card.ID)
@@ -866,7 +868,7 @@ Public Class MelvoLinDeckBuilder
                 End If
                 SaveXMLDeck()
             End If
-            SetToSaveDeck(True) 'raises the save event
+            If _DeckName <> "" Then SetToSaveDeck(True) 'raises the save event
         End If
     End Sub
     Public Sub PrintDeck()
@@ -940,6 +942,7 @@ Public Class MelvoLinDeckBuilder
             mfCardPic.Dispose()
             mfCardPic = Nothing
         End If
+        mbShowCard = False
         RaiseEvent CardPicClosing()
     End Sub
 
