@@ -28,10 +28,14 @@ Public Class GameTests
         Return path
     End Function
 
+    ''' <summary>Types the number in the Count dialog and presses Enter.</summary>
     Friend Shared Function Bid(ByVal value As Integer) As Action(Of Form)
         Return Sub(f)
-                   CType(f, Count).updBid.Value = value
-                   f.Close()
+                   Dim typed = CType(f, Count).updBid.Controls.OfType(Of TextBox)().Single()
+                   typed.Text = CStr(value)
+                   Ui.Raise(typed, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                   ' A dialog that the key's down stroke closed takes no key press.
+                   If f.DialogResult = DialogResult.None Then Ui.Raise(typed, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
                End Sub
     End Function
 

@@ -85,11 +85,20 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
-    Public Sub ConnectingWithNoHostSaysSo()
-        Dim client As New ConnClient
-        Dim atClient As New Heard(client)
-        client.Connect("127.0.0.1", "Guest")
-        Assert.Equal({"sys:Could not connect to Server"}, atClient.Lines.ToArray())
+    Public Sub ConnectingWindowWithNoHostSaysSoAndKeepsNoClient()
+        Dim main = StartupTests.OpenMain()
+        Try
+            Dim ui As New Ui(Ui.Close, Ui.Close)
+            Using ui
+                main.mnuConn.PerformClick()
+            End Using
+            Assert.Equal("Server is not active. Try again.", ui.Texts(1))
+            Assert.Contains("Could not connect to Server", main.ctrlChat.rtfChat.Text)
+            Assert.Null(main.CLient)
+            Assert.DoesNotContain(" Client", main.Text)
+        Finally
+            main.Close()
+        End Try
     End Sub
 
     <Fact>
@@ -142,11 +151,19 @@ Public Class NetworkTests
     End Sub
 
     <Fact>
-    Public Sub ConnectingWindowJoinsTheHostAndLeavesIt()
+    Public Sub ConnectingWindowIsDroppedWithATakenNameAndOtherwiseJoinsTheHostAndLeavesIt()
         Dim server = StartServer("Host")
         Dim atHost As New Heard(server)
         Dim main = StartupTests.OpenMain()
         Try
+            server.UserName = main.UserName
+            Using New Ui(Ui.Close)
+                main.mnuConn.PerformClick()
+            End Using
+            Assert.True(Ui.WaitFor(Function() main.CLient Is Nothing))
+            Assert.Contains("Please change your UserName and try again", main.ctrlChat.rtfChat.Text)
+            Assert.DoesNotContain(" Client", main.Text)
+            server.UserName = "Host"
             Using New Ui(Ui.Close)
                 main.mnuConn.PerformClick()
             End Using

@@ -34,9 +34,9 @@ Public Class TwoPlayerTests
         Return Mine(play, id)
     End Function
 
-    ''' <summary>Starts a game between a host and a client window in one process, runs the test on it
-    ''' (host, guest and the texts of the dialogs answered on the way), then closes both windows.</summary>
-    Friend Shared Sub WithGame(ByVal test As Action(Of fMain, fMain, List(Of String)))
+    ''' <summary>Connects a client window to a host window in one process, runs the test on them,
+    ''' then closes both windows.</summary>
+    Private Shared Sub WithPlayers(ByVal test As Action(Of fMain, fMain))
         Dim host = StartupTests.OpenMain(), guest As fMain = Nothing
         host.UserName = "Ann"
         Try
@@ -47,6 +47,17 @@ Public Class TwoPlayerTests
                 guest.mnuConn.PerformClick()
             End Using
             Assert.True(Ui.WaitFor(Function() guest.Connected))
+            test(host, guest)
+        Finally
+            host.Close()
+            If guest IsNot Nothing Then guest.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Starts a game between a host and a client window, runs the test on it (host, guest
+    ''' and the texts of the dialogs answered on the way), then closes both windows.</summary>
+    Friend Shared Sub WithGame(ByVal test As Action(Of fMain, fMain, List(Of String)))
+        WithPlayers(Sub(host, guest)
             Dim dialogs As New Ui(Ui.Press("Yes"), Ui.ChooseFile(guest.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(1),
                              Ui.ChooseFile(host.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(3))
             Using dialogs
@@ -54,10 +65,19 @@ Public Class TwoPlayerTests
                 Assert.True(Ui.WaitFor(Function() host.playMain.InGame AndAlso host.playMain.Game.OppBid = 1 AndAlso guest.playMain.Game.OppBid = 3))
             End Using
             test(host, guest, dialogs.Texts)
-        Finally
-            host.Close()
-            If guest IsNot Nothing Then guest.Close()
-        End Try
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ADeclinedGameRequestIsToldToTheChallenger()
+        WithPlayers(Sub(host, guest)
+            Dim ui As New Ui(Ui.Press("No"), Ui.Close)
+            Using ui
+                host.mnuGame.PerformClick()
+                Assert.True(Ui.WaitFor(Function() ui.Texts.Count = 2))
+            End Using
+            Assert.Equal("Game Refused", ui.Texts(1))
+        End Sub)
     End Sub
 
     <Fact>

@@ -56,6 +56,7 @@ Public Class ConnClient
             SendData(Commands.CONNECT & "|" & sUser)
         Catch ex As Exception
             OnGotSysMessage("Could not connect to Server")
+            Throw New ServerNotActiveException
         End Try
     End Sub
     Private Sub ProcessCommands(ByVal strMessage As String)
@@ -67,6 +68,7 @@ Public Class ConnClient
                 OnGotSysMessage(msg(1))
             Case Commands.REFUSE
                 OnGotSysMessage("Please change your UserName and try again")
+                OnServerDisconnected()
             Case Commands.JOIN
                 OnGotConnected()
                 OnGotSysMessage("You have joined the chat")

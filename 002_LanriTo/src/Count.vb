@@ -33,8 +33,9 @@ Public Class Count
         lblText.Text = [Text]
     End Sub
 
-    Private Sub updBid_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles updBid.KeyDown
-        If e.KeyCode = Keys.Enter Then
+    Private Sub updBid_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles updBid.KeyPress
+        ' Enter's key press comes after the control has taken the typed number as its Value.
+        If e.KeyChar = ChrW(Keys.Enter) Then
             Me.Close()
         End If
     End Sub

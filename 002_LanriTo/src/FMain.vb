@@ -424,6 +424,8 @@ Public Class fMain
             Me.TwiManager.ResetTwilight()
             playMain.ClearGameTable()
             StartGame()
+        ElseIf Not Me.playMain.Comm Is Nothing Then
+            Me.playMain.Comm.BroadCast("ACTION", Actions.REFUSE)
         End If
     End Sub
 
