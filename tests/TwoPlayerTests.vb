@@ -118,9 +118,14 @@ Public Class TwoPlayerTests
             Dim mirrored = Mirror(b, shield)
             shield.mnuDiscard.PerformClick()
             Assert.True(Ui.WaitFor(Function() b.pnlOppDiscard.Controls.Contains(mirrored)))
+            shield.mnuPlay.PerformClick()
+            Assert.Contains(shield, a.GameTable.Controls.OfType(Of ctrlCard)())
+            Assert.True(Ui.WaitFor(Function() Mirror(b, shield) IsNot Nothing))
             mirrored = Mirror(b, axeman)
             axeman.mnuDead.PerformClick()
             Assert.True(Ui.WaitFor(Function() b.pnlOppDead.Controls.Contains(mirrored)))
+            a.Hand.OfType(Of ctrlCard)().First().mnuDead.PerformClick()
+            Assert.True(Ui.WaitFor(Function() guest.TwiManager.Controls.Find("lblOppCards", True)(0).Text = "Opp. Hand: 4"))
 
             a.btnMyTurn.PerformClick()
             Assert.True(Ui.WaitFor(Function() b.btnOppFellow.Text = "Hide Fellowship"))
@@ -129,6 +134,7 @@ Public Class TwoPlayerTests
 
     <Fact>
     Public Sub SitesArePlayedFromTheSiteMenuAndMovedControlledLiberatedAndRemovedOnBothTables()
+        IO.File.Delete(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "images", "cards", "1_22.jpg"))
         WithGame(Sub(host, guest, texts)
             Dim a = host.playMain, b = guest.playMain
             Ui.WithMenu(a.flySites, Sub() Ui.Raise(a.Site_3, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)))
@@ -140,6 +146,12 @@ Public Class TwoPlayerTests
             Assert.True(Ui.WaitFor(Function() b.Site_3.Controls.Count = 1))
             Dim theirs = CType(b.Site_3.Controls(0), ctrlCard)
             Assert.Equal("1_22", theirs.MelvoLinCard.ID)
+            site.btnDownload.PerformClick()
+            Assert.True(Ui.WaitFor(Function() site.Controls.Contains(site.picImg) AndAlso site.picImg.Image IsNot Nothing))
+            a.btnHideSites.PerformClick()
+            Assert.False(a.pnlSites.Visible)
+            a.btnShowSites.PerformClick()
+            Assert.True(a.pnlSites.Visible)
 
             site.mnuMove.PerformClick()
             Assert.Equal(3, a.MySite)
@@ -156,15 +168,23 @@ Public Class TwoPlayerTests
 
             a.mnuItemFill.PerformClick()
             Assert.Equal(9, a.Game.SiteStack.Count)
+            Dim removeAfterDoubleClick As Boolean = True
             Using New Ui(Sub(f)
                              Dim s = CType(f, SiteStack)
+                             Dim item = s.lstSites.GetItemRectangle(0)
+                             For Each clicks In {1, 2}
+                                 Ui.Raise(s.lstSites, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, clicks, item.X + 5, item.Y + 5, 0))
+                                 Ui.Raise(s.lstSites, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, clicks, item.X + 5, item.Y + 5, 0))
+                             Next
+                             removeAfterDoubleClick = s.btnRemove.Enabled
                              s.lstSites.SelectedIndex = 0
                              s.btnRemove.PerformClick()
                              f.Close()
                          End Sub)
                 a.mnuItemRemoveSite.PerformClick()
             End Using
-            Assert.Equal(8, a.Game.SiteStack.Count)
+            Assert.False(removeAfterDoubleClick)
+            Assert.Equal(7, a.Game.SiteStack.Count)
             a.mnuItemRevealRandom.PerformClick()
             Assert.True(Ui.WaitFor(Function() guest.ctrlChat.rtfChat.Text.Contains("Randomly Reveals ")))
 

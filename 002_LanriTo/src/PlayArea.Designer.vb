@@ -98,6 +98,7 @@ Partial Class PlayArea
         Me.pnlDead = New System.Windows.Forms.Panel
         Me.lblDead = New System.Windows.Forms.Label
         Me.btnShowSites = New System.Windows.Forms.Button
+        Me.btnHideSites = New System.Windows.Forms.Button
         Me.pnlSiteStack = New System.Windows.Forms.Panel
         Me.btnSiteStack = New System.Windows.Forms.Button
         Me.flyHand = New System.Windows.Forms.ContextMenu
@@ -223,9 +224,10 @@ Partial Class PlayArea
         Me.pnlSites.Controls.Add(Me.Site_7)
         Me.pnlSites.Controls.Add(Me.Site_8)
         Me.pnlSites.Controls.Add(Me.Site_9)
+        Me.pnlSites.Controls.Add(Me.btnHideSites)
         Me.pnlSites.Location = New System.Drawing.Point(0, 0)
         Me.pnlSites.Name = "pnlSites"
-        Me.pnlSites.Size = New System.Drawing.Size(104, 472)
+        Me.pnlSites.Size = New System.Drawing.Size(184, 472)
         Me.pnlSites.TabIndex = 21
         '
         'Site_1
@@ -445,6 +447,16 @@ Partial Class PlayArea
         Me.btnShowSites.Size = New System.Drawing.Size(72, 32)
         Me.btnShowSites.TabIndex = 25
         Me.btnShowSites.Text = "Show Sites"
+        '
+        'btnHideSites
+        '
+        Me.btnHideSites.BackColor = System.Drawing.SystemColors.Control
+        Me.btnHideSites.BackgroundImage = CType(resources.GetObject("btnHideSites.BackgroundImage"), System.Drawing.Image)
+        Me.btnHideSites.Location = New System.Drawing.Point(112, 8)
+        Me.btnHideSites.Name = "btnHideSites"
+        Me.btnHideSites.Size = New System.Drawing.Size(72, 32)
+        Me.btnHideSites.TabIndex = 9
+        Me.btnHideSites.Text = "Hide Sites"
         '
         'pnlSiteStack
         '
@@ -693,5 +705,6 @@ Partial Class PlayArea
     Friend WithEvents btnSiteStack As System.Windows.Forms.Button
     Friend WithEvents btnMyTurn As System.Windows.Forms.Button
     Friend WithEvents btnShowSites As System.Windows.Forms.Button
+    Friend WithEvents btnHideSites As System.Windows.Forms.Button
 
 End Class

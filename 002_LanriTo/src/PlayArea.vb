@@ -777,13 +777,13 @@ Public Class PlayArea
     Private Function RingLoc() As Point
         Dim pt As Point = pnlDeck.Location
         pt.Y -= 113
-        ' Same height as AboveDeck but just right of the 104-pixel site column, at X 136.
+        ' Same height as AboveDeck but just right of the 184-pixel site column, at X 216.
         pt.X = pnlSites.Width + 32
         Return pt
     End Function
     Private Function OppRingLoc() As Point
         Dim pt As Point = pnlOppDeck.Location
-        ' Mirror of RingLoc under the opponent deck: (136,121) at design size.
+        ' Mirror of RingLoc under the opponent deck: (216,121) at design size.
         pt.Y += 113
         pt.X = pnlSites.Width + 32
         Return pt
@@ -1365,7 +1365,7 @@ Public Class PlayArea
         Next
         SendMessage(eType.SysMsg, "Fills the site stack")
     End Sub
-    Private Sub btnHideSites_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnHideSites_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHideSites.Click
         pnlSites.Hide()
     End Sub
     Private Sub btnShowSites_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnShowSites.Click

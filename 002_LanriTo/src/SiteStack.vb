@@ -85,8 +85,7 @@ Public Class SiteStack
         ' the first equal entry and does nothing if none is found.
         _Table.Game.SiteStack.Remove(CStr(Me.lstSites.SelectedItem))
         Me._Sites.Remove(CStr(Me.lstSites.SelectedItem))
-        ' Clearing the selection raises SelectedIndexChanged, which enables the button again. The
-        ' disable has to come after this line.
+        ' Clearing the selection raises SelectedIndexChanged, which also disables the button.
         Me.lstSites.SelectedIndex = -1
         Me.btnRemove.Enabled = False
         RedrawListBox()
@@ -114,8 +113,9 @@ Public Class SiteStack
     End Sub
 
     Private Sub lstSites_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstSites.SelectedIndexChanged
-        ' This also runs when the selection is cleared to -1.
-        btnRemove.Enabled = True
+        ' This also runs when the selection is cleared to -1, and under Mono after the click that
+        ' ends a double-click, so Remove is enabled only while an entry is selected.
+        btnRemove.Enabled = Me.lstSites.SelectedIndex >= 0
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
@@ -123,8 +123,7 @@ Public Class SiteStack
         _Table.SendMessage(eType.SysMsg, msg)
         _Table.Game.SiteStack.Remove(CStr(Me.lstSites.SelectedItem))
         Me._Sites.Remove(CStr(Me.lstSites.SelectedItem))
-        ' This re-enables the button through SelectedIndexChanged. The disable below must stay
-        ' last.
+        ' This also disables the button through SelectedIndexChanged.
         Me.lstSites.SelectedIndex = -1
         RedrawListBox()
         Me.btnRemove.Enabled = False

@@ -180,6 +180,7 @@ Public Class ctrlCard
             If HasImage Then
                 Me.Controls.Remove(Me.btnDownload)
                 Me.btnDownload.Dispose()
+                If Not Me.Controls.Contains(picImg) Then Me.Controls.Add(picImg)
                 picImg.Image = _Card.Image
 
                 AddHandler picImg.MouseHover, AddressOf CardMouseHover
@@ -859,7 +860,7 @@ Public Class ctrlCard
 
     Private Sub CheckMenu()
         'Show the Proper options for this card
-        If Not mnuView Is Nothing Then
+        If Not mnuView Is Nothing AndAlso flyCard.MenuItems.Contains(mnuView) Then
             flyCard.MenuItems.Remove(mnuView)
         End If
 
@@ -1032,6 +1033,7 @@ Public Class ctrlCard
         SendMessage(Connect.eType.Command, "DEAD@" & Me._Card.ID & "@" & Me._Card.UniqueID)
         SendToDead(True)
         SendMessage(Connect.eType.SysMsg, "Puts " & _Card.Tittle & " in DeadPile")
+        _PlayArea.UpdateCardsInHand()
     End Sub
 
     Private Sub Hand(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHand.Click
