@@ -62,6 +62,8 @@ Public Class SaveLoadTests
             CType(a.Site_1.Controls(0), ctrlCard).mnuControl.PerformClick()
             a.mnuItemFill.PerformClick()
             host.TwiManager.btnPlus3.PerformClick()
+            host.TwiManager.btnThreatAdd.PerformClick()
+            host.TwiManager.btnThreatAdd.PerformClick()
             Assert.True(Ui.WaitFor(Function() guest.TwiManager.Twilight = 3 AndAlso b.Site_1.Controls.Count = 1 AndAlso
                                        b.pnlTable.Controls.OfType(Of ctrlCard)().Count() = 5))
             Dim hostBefore = Table(host)
@@ -80,7 +82,9 @@ Public Class SaveLoadTests
             a.mnuDraw3.PerformClick()
             axeman.mnuDead.PerformClick()
             host.TwiManager.btnReset.PerformClick()
-            Assert.True(Ui.WaitFor(Function() guest.TwiManager.Twilight = 0))
+            host.TwiManager.btnThreatAdd.PerformClick()
+            Dim oppHand = guest.TwiManager.Controls.Find("lblOppCards", True)(0)
+            Assert.True(Ui.WaitFor(Function() guest.TwiManager.Twilight = 0 AndAlso oppHand.Text = "Opp. Hand: 8"))
             Assert.NotEqual(hostBefore, Table(host))
 
             Using New Ui(Ui.ChooseFile(host.dlgLoadGame, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "save", "match1.sds")), Ui.Press("Yes"))
@@ -89,6 +93,13 @@ Public Class SaveLoadTests
                 Assert.True(Ui.WaitFor(Function() Table(host).SequenceEqual(hostBefore) AndAlso Table(guest).SequenceEqual(hostBefore)))
             End Using
             Assert.Equal(hostBefore, Table(host))
+            Assert.Equal(2, host.TwiManager.Threats)
+            Assert.True(Ui.WaitFor(Function() guest.TwiManager.lblThreatsOpp.Text = "Threats Opp: 2" AndAlso oppHand.Text = "Opp. Hand: 5"))
+
+            Dim oppFrodo = b.pnlTable.Controls.OfType(Of ctrlCard)().Single(Function(c) c.MelvoLinCard.Side = "Frodo" AndAlso Not c.MyCard)
+            Dim burdens = oppFrodo.Controls.OfType(Of Token)().Count()
+            a.pnlTable.Controls.OfType(Of ctrlCard)().Single(Function(c) c.MelvoLinCard.Side = "Frodo" AndAlso c.MyCard).mnuBurden.PerformClick()
+            Assert.True(Ui.WaitFor(Function() oppFrodo.Controls.OfType(Of Token)().Count() = burdens + 1))
         End Sub)
     End Sub
 

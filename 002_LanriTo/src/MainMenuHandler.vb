@@ -452,6 +452,7 @@ Public Class MainMenuHandler
                 ' The saved UniqueID replaces the new card's own, so the attachment pass below
                 ' can match cards by the IDs stored in AttachedTo.
                 copCard._Card.UniqueID = stUniqueID
+                oMain.playMain.CheckFrodoOrRing(copCard, myCard)
 
                 If eLoc = eCardLocation.Table And myCard = True Then
                     oMain.playMain.AddCardToTable(copCard, eLocation.TableMine)
@@ -529,6 +530,7 @@ Public Class MainMenuHandler
             ' The stacks are cleared and refilled from the save, replacing whatever
             ' Game.LoadGame put in them.
             oMain.TwiManager.ChangeTwilight(LoadGame.Twilight)
+            oMain.TwiManager.UpdateThreats(LoadGame.Threats - oMain.TwiManager.Threats)
             oMain.playMain.Game.SiteStack.Clear()
             oMain.playMain.Game.FullSiteStack.Clear()
             Dim sItem As String
@@ -580,6 +582,7 @@ Public Class MainMenuHandler
             oMain.playMain.mnuPlayBearer.Enabled = False
 
             oMain.playMain.SetCardsInDeck()
+            oMain.playMain.UpdateCardsInHand()
 
             oMain.mnuCardView.Enabled = True
 

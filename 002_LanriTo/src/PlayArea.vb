@@ -811,7 +811,7 @@ Public Class PlayArea
         End If
 
     End Sub
-    Private Sub CheckFrodoOrRing(ByVal Card As ctrlCard, ByVal Mine As Boolean)
+    Friend Sub CheckFrodoOrRing(ByVal Card As ctrlCard, ByVal Mine As Boolean)
 
         If Mine Then
             If Card.MelvoLinCard.Side = "Frodo" Then _Frodo = Card
