@@ -17,13 +17,18 @@ Public Class ChatTests
         chat.Button1.PerformClick()
         Dim panel = chat.Parent
         Assert.Same(main.pnlExpandedChat, panel)
+        For Each shown In {chat.btnReduce, chat.btnBigger, chat.btnShorter}
+            Assert.True(chat.ClientRectangle.Contains(shown.Bounds), shown.Text)
+        Next
         Dim height = panel.Height
         chat.btnBigger.PerformClick()
-        Assert.Equal(height + 20, panel.Height)
+        chat.btnBigger.PerformClick()
+        Assert.Equal(height + 40, panel.Height)
         chat.btnShorter.PerformClick()
-        Assert.Equal(height, panel.Height)
+        Assert.Equal(height + 20, panel.Height)
         chat.btnReduce.PerformClick()
         Assert.Same(main.pnlChat, chat.Parent)
+        Assert.Equal(chat.ClientSize.Height, chat.Button1.Bottom)
         main.Close()
     End Sub
 End Class

@@ -14,26 +14,41 @@ Public Class SettingsTests
     Public Sub DisplaySettingsChangeThePlayAreaAtOnceAndAreKeptForTheNextStart()
         Dim main = StartupTests.OpenMain()
         Dim table = main.playMain.pnlTable
-        Dim before = table.BackgroundImage
+        Dim before = table.BackgroundImage, hand As Drawing.Color
         Using New Ui(Sub(f)
                          Dim ds = CType(f, Display).DisplaySettings1
                          ds.rdoCatSkins.Checked = True
                          ds.rdoSkinElven.Checked = True
+                         hand = CType(main.playMain.pnlHand.BackgroundImage, Drawing.Bitmap).GetPixel(1, 1)
                          Assert.NotNull(table.BackgroundImage)
                          Assert.NotSame(before, table.BackgroundImage)
+                         ds.rdoSkinGondor.Checked = True
                          ds.rdoCatCustom.Checked = True
                          ds.cboPlayAreaColor.SelectedIndex = 41
                          ds.rdoCustomPlayAreaColor.Checked = True
                          ds.cboChatArea.SelectedIndex = 64
                          ds.rdoWound2.Checked = True
+                         ds.rdoBurden2.Checked = True
                          ds.chkWelcome.Checked = False
                          f.Close()
                      End Sub)
             main.btnDisplay.PerformClick()
         End Using
+        Dim reopened As Boolean() = Nothing
+        Using New Ui(Sub(f)
+                         Dim ds = CType(f, Display).DisplaySettings1
+                         reopened = {ds.rdoBurden2.Checked, ds.rdoWound2.Checked}
+                         f.Close()
+                     End Sub)
+            main.btnDisplay.PerformClick()
+        End Using
+        Assert.Equal({True, True}, reopened)
+        Using elven As New Drawing.Bitmap(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "images", "Skins", "hands", "skin_elfSide.jpg"))
+            Assert.Equal(elven.GetPixel(1, 1), hand)
+        End Using
         Assert.Null(table.BackgroundImage)
         Assert.Equal(Drawing.Color.Khaki, table.BackColor)
-        Assert.Equal("Elven", XmlSettings.Skins)
+        Assert.Equal("Gondor", XmlSettings.Skins)
         Dim saved = Config()
         For Each pair In {"GraphicsChoice"" value=""Custom", "PlayingAreaType"" value=""Color", "PlayingAreaTypeColor"" value=""41",
                           "chatBackground"" value=""64", "Wound"" value=""1", "Welcome"" value=""N"}
@@ -49,6 +64,10 @@ Public Class SettingsTests
         XmlSettings.Welcome = "Y"
         XmlSettings.GraphicsChoice = "Skins"
         again.Close()
+        Dim skinned = StartupTests.OpenMain()
+        Assert.Equal(Drawing.Color.Thistle, skinned.ctrlChat.rtfChat.BackColor)
+        XmlSettings.Skins = "Original"
+        skinned.Close()
     End Sub
 
     <Fact>

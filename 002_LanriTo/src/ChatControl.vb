@@ -242,6 +242,17 @@ Public Class ChatControl
         Dim miCurCtl As Form
         Dim i As Integer
 
+        ' Mono leaves a hidden anchored button where it was when the control was resized, so the
+        ' buttons coming into view first take their places from the visible Expand button, and
+        ' are shown before the control moves, because Mono anchors only visible ones.
+        btnReduce.Location = New Point(Button1.Right - btnReduce.Width, Button1.Top)
+        btnBigger.Top = Button1.Top - 50
+        btnShorter.Top = Button1.Top - 26
+        btnReduce.Visible = True
+        Button1.Visible = False
+        btnBigger.Visible = True
+        btnShorter.Visible = True
+
         ' Assumes the control is already on a form.
         miCurCtl = ParentForm
         For i = 0 To miCurCtl.Controls.Count - 1
@@ -252,11 +263,6 @@ Public Class ChatControl
                 pnlChatBox.BringToFront()
             End If
         Next
-
-        btnReduce.Visible = True
-        Button1.Visible = False
-        btnBigger.Visible = True
-        btnShorter.Visible = True
 
     End Sub
 
@@ -329,6 +335,13 @@ Public Class ChatControl
         Dim miCurCtl As Form
         Dim i As Integer, j As Integer
 
+        ' As in Expand: Expand takes the place of the visible Reduce button and is shown first.
+        Button1.Location = New Point(btnReduce.Right - Button1.Width, btnReduce.Top)
+        btnReduce.Visible = False
+        Button1.Visible = True
+        btnBigger.Visible = False
+        btnShorter.Visible = False
+
         miCurCtl = ParentForm
         For i = 0 To miCurCtl.Controls.Count - 1
             controlName = miCurCtl.Controls(i)
@@ -352,11 +365,6 @@ Public Class ChatControl
                 Next
             End If
         Next
-
-        btnReduce.Visible = False
-        Button1.Visible = True
-        btnBigger.Visible = False
-        btnShorter.Visible = False
     End Sub
 
     ''' <summary>

@@ -312,9 +312,9 @@ Partial Public Class DisplaySettings
         If XmlSettings.Skins = "Wraith" Then rdoSkinWraith.Checked = True
         ' A saved value other than "0" or "1" leaves rdoBurden1 unchanged.
         If XmlSettings.Burden = "0" Then rdoBurden1.Checked = True
-        If XmlSettings.Burden = "1" Then rdoBurden1.Checked = True
+        If XmlSettings.Burden = "1" Then rdoBurden2.Checked = True
         If XmlSettings.Wound = "0" Then rdoWound1.Checked = True
-        If XmlSettings.Wound = "1" Then rdoWound1.Checked = True
+        If XmlSettings.Wound = "1" Then rdoWound2.Checked = True
         ' Only "Y" turns the welcome message on. Any other value, including an empty one, turns it
         ' off.
         If XmlSettings.Welcome = "Y" Then

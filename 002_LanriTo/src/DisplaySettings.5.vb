@@ -408,7 +408,7 @@ Partial Public Class DisplaySettings
             Catch ex As Exception
             End Try
             Try
-                PlayMat.pnlHand.BackgroundImage = Image.FromFile("images/Skins/hands/skin_elfside.jpg")
+                PlayMat.pnlHand.BackgroundImage = Image.FromFile("images/Skins/hands/skin_elfSide.jpg")
             Catch ex As Exception
             End Try
             Try

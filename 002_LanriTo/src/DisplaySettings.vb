@@ -73,7 +73,9 @@ Partial Public Class DisplaySettings
     Private nochange As Boolean
 
     'skin colors for skins panel
-    Private SkinColorOriginal, SkinColorElven, SkinColorRohan, SkinColorGondor, SkinColorShire, SkinColorSauron, SkinColorWraith As System.Drawing.Color
+    Private SkinColorOriginal As Color = Color.White, SkinColorElven As Color = Color.PaleTurquoise, SkinColorRohan As Color = Color.PowderBlue,
+        SkinColorGondor As Color = Color.Thistle, SkinColorShire As Color = Color.Khaki, SkinColorSauron As Color = Color.BurlyWood,
+        SkinColorWraith As Color = Color.MistyRose
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

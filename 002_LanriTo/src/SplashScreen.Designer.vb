@@ -97,7 +97,7 @@ Partial Class SplashScreen
         Me.lnkWhatsNew.LinkColor = System.Drawing.Color.Yellow
         Me.lnkWhatsNew.Location = New System.Drawing.Point(112, 32)
         Me.lnkWhatsNew.Name = "lnkWhatsNew"
-        Me.lnkWhatsNew.Size = New System.Drawing.Size(104, 16)
+        Me.lnkWhatsNew.Size = New System.Drawing.Size(104, 24)
         Me.lnkWhatsNew.TabIndex = 8
         Me.lnkWhatsNew.TabStop = True
         Me.lnkWhatsNew.Text = "What's new?"
