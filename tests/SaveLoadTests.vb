@@ -56,6 +56,9 @@ Public Class SaveLoadTests
             b.mnuPlayBearer.PerformClick()
             Dim axeman = TwoPlayerTests.Take(a, "1_1")
             axeman.mnuWound.PerformClick()
+            Dim guard = TwoPlayerTests.Take(a, "1_4")
+            guard.mnuDiscard.PerformClick()
+            guard.mnuPlay.PerformClick()
             a.pnlTable.Controls.OfType(Of ctrlCard)().First(Function(c) c.MelvoLinCard.ID = "1_90").mnuBurden.PerformClick()
             Ui.WithMenu(a.flySites, Sub() Ui.Raise(a.Site_1, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)))
             a.mnuSite1.PerformClick()
@@ -65,7 +68,7 @@ Public Class SaveLoadTests
             host.TwiManager.btnThreatAdd.PerformClick()
             host.TwiManager.btnThreatAdd.PerformClick()
             Assert.True(Ui.WaitFor(Function() guest.TwiManager.Twilight = 3 AndAlso b.Site_1.Controls.Count = 1 AndAlso
-                                       b.pnlTable.Controls.OfType(Of ctrlCard)().Count() = 5))
+                                       b.pnlTable.Controls.OfType(Of ctrlCard)().Count() = 6))
             Dim hostBefore = Table(host)
 
             Dim dialogs As New Ui(Sub(f)

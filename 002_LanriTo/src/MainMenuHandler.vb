@@ -200,7 +200,10 @@ Public Class MainMenuHandler
         Next
 
         'Save the cards in play
+        ' The card lists keep cards that have since left for another place, so each loop skips
+        ' a card that is no longer where its list says.
         For Each oCard In oMain.playMain.CardsInTable
+            If oCard.Parent IsNot oMain.playMain.pnlTable Then Continue For
             ' UniqueID, MyCard, CoordinatesX, CoordinatesY, Burdens, Wounds, ID, AttachedTo
             ' and Location are parallel lists. Entry i in each describes the same card, and
             ' LoadGame reads them back by index, so every loop here must add to all nine.
@@ -243,6 +246,7 @@ Public Class MainMenuHandler
         Next
 
         For Each oCard In oMain.playMain.CardsInDiscard
+            If oCard.Parent Is Nothing OrElse oCard.CardLoc <> eCardLocation.Discard Then Continue For
             SaveGame.UniqueID.Add(oCard._Card.UniqueID)
             SaveGame.MyCard.Add(oCard.MyCard)
             SaveGame.CoordinatesX.Add(oCard.Location.X)
@@ -259,6 +263,7 @@ Public Class MainMenuHandler
         Next
 
         For Each oCard In oMain.playMain.CardsInDead
+            If oCard.Parent Is Nothing OrElse oCard.CardLoc <> eCardLocation.Dead Then Continue For
             SaveGame.UniqueID.Add(oCard._Card.UniqueID)
             SaveGame.MyCard.Add(oCard.MyCard)
             SaveGame.CoordinatesX.Add(oCard.Location.X)
