@@ -270,9 +270,14 @@ Public Class fMain
     ''' Only the client side is cleared here; Server keeps its value.
     ''' </summary>
     Private Sub ServerDisConnected() Handles CLient.ServerDisconnected
-        Me.Connected = False
-        Me.CLient = Nothing
-        SetText()
+        ' A refusal or a disconnect arrives on the connection's thread.
+        If Me.InvokeRequired Then
+            Me.Invoke(New MethodInvoker(AddressOf ServerDisConnected))
+        Else
+            Me.Connected = False
+            Me.CLient = Nothing
+            SetText()
+        End If
     End Sub
 
     ''' <summary>
