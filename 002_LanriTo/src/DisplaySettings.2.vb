@@ -7,16 +7,6 @@ Partial Public Class DisplaySettings
     ''' reloads every control from the current settings.
     ''' </summary>
     Public Sub setPlayArea(ByVal fPlayArea As PlayArea, ByVal pnlTwilight As TwilightManager, ByVal pnlChatControl As ChatControl)
-        ' Every skin tint also appears in colorArray, for example White at 8, Khaki at 41 and
-        ' PaleTurquoise at 64.
-        SkinColorOriginal = System.Drawing.Color.White
-        SkinColorElven = System.Drawing.Color.PaleTurquoise
-        SkinColorRohan = System.Drawing.Color.PowderBlue
-        SkinColorGondor = System.Drawing.Color.Thistle
-        SkinColorShire = System.Drawing.Color.Khaki
-        SkinColorSauron = System.Drawing.Color.BurlyWood
-        SkinColorWraith = System.Drawing.Color.MistyRose
-
         ' colorArray and colorName are parallel: entry i of each is the same colour, from 0 to 98.
         ' Insert or reorder both together. Both arrays need at least 99 elements before this runs,
         ' or the assignments fail.

@@ -73,6 +73,8 @@ Partial Public Class DisplaySettings
     Private nochange As Boolean
 
     'skin colors for skins panel
+    ' Every skin tint also appears in colorArray, for example White at 8, Khaki at 41 and
+    ' PaleTurquoise at 64.
     Private SkinColorOriginal As Color = Color.White, SkinColorElven As Color = Color.PaleTurquoise, SkinColorRohan As Color = Color.PowderBlue,
         SkinColorGondor As Color = Color.Thistle, SkinColorShire As Color = Color.Khaki, SkinColorSauron As Color = Color.BurlyWood,
         SkinColorWraith As Color = Color.MistyRose
