@@ -39,6 +39,20 @@ Public Class GameTests
                End Sub
     End Function
 
+    ''' <summary>Runs an action that opens the Search dialog, after answering the dialogs given before it,
+    ''' and returns the IDs of the cards the Search dialog lists.</summary>
+    Friend Shared Function Listed(ByVal open As Action, ByVal ParamArray before() As Action(Of Form)) As String()
+        Dim ids As String() = Nothing
+        Using New Ui(before.Concat({Sub(f As Form)
+                                        ids = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
+                                        f.Close()
+                                    End Sub}).ToArray())
+            open()
+            Assert.True(Ui.WaitFor(Function() ids IsNot Nothing))
+        End Using
+        Return ids
+    End Function
+
     ''' <summary>New Game with no opponent: the deck dialog, then the bid.</summary>
     Friend Shared Function StartAlone(Optional ByVal deck As String = Nothing) As fMain
         Dim main = StartupTests.OpenMain()
@@ -85,13 +99,7 @@ Public Class GameTests
         Assert.Equal(0, play.Hand.Count)
         Assert.Equal("Draw:63", play.lblCards.Text)
 
-        Dim viewed As String() = Nothing
-        Using New Ui(Bid(3), Sub(f)
-                                 viewed = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
-                                 f.Close()
-                             End Sub)
-            play.mnuViewTop.PerformClick()
-        End Using
+        Dim viewed = Listed(AddressOf play.mnuViewTop.PerformClick, Bid(3))
         Assert.Equal(Enumerable.Range(0, 3).Select(Function(i) play.Game.DrawDeck(i).ID).ToArray(), viewed)
 
         Using New Ui(Sub(f)

@@ -188,15 +188,7 @@ Public Class TwoPlayerTests
             a.mnuItemRevealRandom.PerformClick()
             Assert.True(Ui.WaitFor(Function() guest.ctrlChat.rtfChat.Text.Contains("Randomly Reveals ")))
 
-            Dim shown As String() = Nothing
-            Using New Ui(GameTests.Bid(2), Sub(f)
-                                               shown = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
-                                               f.Close()
-                                           End Sub)
-                a.mnuShowTop.PerformClick()
-                Assert.True(Ui.WaitFor(Function() shown IsNot Nothing))
-            End Using
-            Assert.Equal({a.Game.DrawDeck(0).ID, a.Game.DrawDeck(1).ID}, shown)
+            Assert.Equal({a.Game.DrawDeck(0).ID, a.Game.DrawDeck(1).ID}, GameTests.Listed(AddressOf a.mnuShowTop.PerformClick, GameTests.Bid(2)))
         End Sub)
     End Sub
 
@@ -225,15 +217,7 @@ Public Class TwoPlayerTests
             Assert.Same(ranger.MelvoLinCard, a.Game.DrawDeck(a.Game.DrawDeck.Count - 1))
             Assert.True(Ui.WaitFor(Function() Mirror(b, guard) Is Nothing AndAlso Mirror(b, ranger) Is Nothing AndAlso b.lblOppCards.Text = "Draw:" & a.Game.DrawDeck.Count))
 
-            Dim shown As String() = Nothing
-            Using New Ui(Sub(f)
-                             shown = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
-                             f.Close()
-                         End Sub)
-                a.mnuShowHand.PerformClick()
-                Assert.True(Ui.WaitFor(Function() shown IsNot Nothing))
-            End Using
-            Assert.Equal({"1_2"}, shown)
+            Assert.Equal({"1_2"}, GameTests.Listed(AddressOf a.mnuShowHand.PerformClick))
 
             a.btnMyTurn.PerformClick()
             Assert.True(Ui.WaitFor(Function() b.btnMyFellow.Text = "Show Fellowship"))
