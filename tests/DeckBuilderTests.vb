@@ -213,6 +213,33 @@ Public Class DeckBuilderTests
     End Sub
 
     <Fact>
+    Public Sub RemovingACardOrAddingADeckMarksItUnsavedAndACancelledSaveAsWritesNothing()
+        Dim deck = GameTests.MakeDeck()
+        Using New Ui(Ui.ChooseFile(b.dlgOpen, deck))
+            form.mnuOpen.PerformClick()
+        End Using
+        form.mnuSave.PerformClick()
+        Dim saved = File.ReadAllText(deck)
+        Remove(b.lstSites, "1_20")
+        Assert.EndsWith("(*)", form.Text)
+        Using New Ui(Ui.Press("OK"), Ui.Close)
+            form.mnuSaveAs.PerformClick()
+        End Using
+        Assert.Equal(saved, File.ReadAllText(deck))
+        Assert.EndsWith("(*)", form.Text)
+        Using New Ui(Ui.Press("OK"))
+            form.mnuSave.PerformClick()
+        End Using
+        Assert.False(form.Text.EndsWith("(*)"))
+        Using New Ui(Ui.ChooseFile(b.dlgOpen, GameTests.MakeDeck()))
+            form.mnuAdd.PerformClick()
+        End Using
+        Assert.Equal(9, b.lstSites.Items.Count)
+        Assert.EndsWith("(*)", form.Text)
+        CloseUnsaved()
+    End Sub
+
+    <Fact>
     Public Sub ViewCardShowsTheLocalPictureOrDownloadsAndKeepsIt()
         Dim kept = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "images", "cards", "1_2.jpg")
         File.Delete(kept)

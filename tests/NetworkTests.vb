@@ -175,6 +175,13 @@ Public Class NetworkTests
             main.mnuDisc.PerformClick()
             Assert.True(atHost.Has("sys:" & main.UserName & " has left the chat."))
             Assert.True(main.mnuConn.Enabled)
+            Dim heard = atHost.Lines.Count
+            Using New Ui(Ui.ChooseFile(main.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(2))
+                main.mnuGame.PerformClick()
+            End Using
+            Assert.True(main.playMain.InGame)
+            Thread.Sleep(500)
+            Assert.Equal(heard, atHost.Lines.Count)
         Finally
             server.StopServer()
             main.Close()

@@ -211,13 +211,22 @@ Public Class TwoPlayerTests
             Assert.Contains(archer, a.Hand.OfType(Of ctrlCard)())
             Assert.True(Ui.WaitFor(Function() Mirror(b, archer) Is Nothing AndAlso
                                        guest.TwiManager.Controls.Find("lblOppCards", True)(0).Text = "Opp. Hand: 1"))
+            ' To Hand on a hand card tells the opponent nothing.
+            archer.mnuHand.PerformClick()
+            Dim elf = Take(a, "1_5")
+            Assert.True(Ui.WaitFor(Function() Mirror(b, elf) IsNot Nothing))
+            Dim discarded = Mirror(b, elf)
+            elf.mnuDiscard.PerformClick()
+            Assert.True(Ui.WaitFor(Function() b.pnlOppDiscard.Controls.Contains(discarded)))
+            elf.mnuHand.PerformClick()
+            Assert.True(Ui.WaitFor(Function() Not b.pnlOppDiscard.Controls.Contains(discarded)))
             guard.mnuDeckTop.PerformClick()
             Assert.Same(guard.MelvoLinCard, a.Game.DrawDeck(0))
             ranger.mnuDeckBottom.PerformClick()
             Assert.Same(ranger.MelvoLinCard, a.Game.DrawDeck(a.Game.DrawDeck.Count - 1))
             Assert.True(Ui.WaitFor(Function() Mirror(b, guard) Is Nothing AndAlso Mirror(b, ranger) Is Nothing AndAlso b.lblOppCards.Text = "Draw:" & a.Game.DrawDeck.Count))
 
-            Assert.Equal({"1_2"}, GameTests.Listed(AddressOf a.mnuShowHand.PerformClick))
+            Assert.Equal({"1_2", "1_5"}, GameTests.Listed(AddressOf a.mnuShowHand.PerformClick))
 
             a.btnMyTurn.PerformClick()
             Assert.True(Ui.WaitFor(Function() b.btnMyFellow.Text = "Show Fellowship"))

@@ -41,7 +41,6 @@ Partial Class Count
         Me.updBid.Name = "updBid"
         Me.updBid.Size = New System.Drawing.Size(48, 20)
         Me.updBid.TabIndex = 1
-        Me.updBid.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'Count
         '

@@ -276,6 +276,7 @@ Public Class fMain
         Else
             Me.Connected = False
             Me.CLient = Nothing
+            Me.playMain.Comm = Nothing
             SetText()
         End If
     End Sub

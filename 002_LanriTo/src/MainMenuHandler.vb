@@ -64,6 +64,7 @@ Public Class MainMenuHandler
             oMain.CLient = Nothing
         End If
         oMain.Connected = False
+        oMain.playMain.Comm = Nothing
 
     End Sub
 

@@ -90,14 +90,15 @@ Public Class MelvoLinDeckBuilder
 
 #Region " Private Methods "
 
-    Private Sub GetSavePath()
+    Private Function GetSavePath() As Boolean
         Dim dlgResult As DialogResult = dlgSave.ShowDialog(Me)
         If dlgResult = DialogResult.OK Then
             GetDeckNameAndPath(dlgSave.FileName)
             If dlgSave.FilterIndex = 3 Then bSaveHtml = True
             OnDeckNameChanged()
         End If
-    End Sub
+        Return dlgResult = DialogResult.OK
+    End Function
     Private Sub GetDeckNameAndPath(ByVal FullPath As String)
         Try
             Dim iStartPos As Integer
@@ -664,6 +665,7 @@ Public Class MelvoLinDeckBuilder
             End Try
         Next
         dtDeck.AcceptChanges()
+        SetToSaveDeck(False)
         GetCardCount()
     End Sub
 
@@ -816,6 +818,7 @@ Public Class MelvoLinDeckBuilder
             dtDeck.Rows.Remove(drv.Row)
         End If
         dtDeck.AcceptChanges()
+        SetToSaveDeck(False)
         GetCardCount()
     End Sub
 #End Region
@@ -855,7 +858,8 @@ Public Class MelvoLinDeckBuilder
             ' input for the transform. HTML is produced only when the third filter, Html, was
             ' picked in the dialog.
             If ChoosePath Then
-                GetSavePath()
+                ' A cancelled Save As writes nothing and leaves the deck unsaved.
+                If Not GetSavePath() Then Exit Sub
                 SaveXMLDeck()
                 If bSaveHtml Then
                     SaveHTMLDeck()

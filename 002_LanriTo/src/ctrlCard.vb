@@ -841,13 +841,6 @@ Public Class ctrlCard
                 bTell = True
                 prevLoc = eCardLocation.Table
         End Select
-        ' A move into Hand overrides the mapping above and reports the previous location
-        ' unchanged, even Hand or Deck.
-        If Location = eCardLocation.Hand Then
-            bTell = True
-            prevLoc = _CardLoc
-        End If
-
         If bTell Then
             ' CStr on an enum gives its numeric value, so the opponent must read the same
             ' eCardLocation numbering.
@@ -969,8 +962,8 @@ Public Class ctrlCard
         End If
 
         ' Coming from Hand, SetLocation sends no REMOVE, since only Dead, Discard and Table
-        ' leavers or moves into Hand report one; the PLAY message below tells the opponent
-        ' instead. Coming from Discard, a REMOVE for OppDiscard goes out first.
+        ' leavers report one; the PLAY message below tells the opponent instead. Coming from
+        ' Discard, a REMOVE for OppDiscard goes out first.
         Me.SetLocation(eCardLocation.Table)
 
         _PlayArea.AddCardToTable(Me, eLocation.TableMine)
