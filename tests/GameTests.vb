@@ -53,9 +53,9 @@ Public Class GameTests
         Return ids
     End Function
 
-    ''' <summary>New Game with no opponent: the deck dialog, then the bid.</summary>
-    Friend Shared Function StartAlone(Optional ByVal deck As String = Nothing) As fMain
-        Dim main = StartupTests.OpenMain()
+    ''' <summary>New Game with no opponent, in a new window or the one given: the deck dialog, then the bid.</summary>
+    Friend Shared Function StartAlone(Optional ByVal deck As String = Nothing, Optional ByVal main As fMain = Nothing) As fMain
+        main = If(main, StartupTests.OpenMain())
         Using New Ui(Ui.ChooseFile(main.dlgOpen, If(deck, MakeDeck())), Bid(2))
             main.mnuGame.PerformClick()
         End Using

@@ -176,9 +176,7 @@ Public Class NetworkTests
             Assert.True(atHost.Has("sys:" & main.UserName & " has left the chat."))
             Assert.True(main.mnuConn.Enabled)
             Dim heard = atHost.Lines.Count
-            Using New Ui(Ui.ChooseFile(main.dlgOpen, GameTests.MakeDeck()), GameTests.Bid(2))
-                main.mnuGame.PerformClick()
-            End Using
+            GameTests.StartAlone(main:=main)
             Assert.True(main.playMain.InGame)
             Thread.Sleep(500)
             Assert.Equal(heard, atHost.Lines.Count)
