@@ -43,13 +43,15 @@ Public Class GameTests
     ''' and returns the IDs of the cards the Search dialog lists.</summary>
     Friend Shared Function Listed(ByVal open As Action, ByVal ParamArray before() As Action(Of Form)) As String()
         Dim ids As String() = Nothing
-        Using New Ui(before.Concat({Sub(f As Form)
-                                        ids = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
-                                        f.Close()
-                                    End Sub}).ToArray())
+        Dim dialogs As New Ui(before.Concat({Sub(f As Form)
+                                                 ids = CType(f, Search).lstCards.Items.Cast(Of PlayCard).Select(Function(c) c.ID).ToArray()
+                                                 f.Close()
+                                             End Sub}).ToArray())
+        Using dialogs
             open()
             Assert.True(Ui.WaitFor(Function() ids IsNot Nothing))
         End Using
+        Assert.Empty(dialogs.OffThread)
         Return ids
     End Function
 
@@ -68,7 +70,17 @@ Public Class GameTests
 
     <Fact>
     Public Sub NewGameAloneStartsAtOnceAndTheDeckAndHandMenusWork()
-        Dim main = StartAlone()
+        Dim main = StartupTests.OpenMain()
+        Dim bad = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dck")
+        File.WriteAllText(bad, "not a deck")
+        Dim ui As New Ui(Ui.ChooseFile(main.dlgOpen, bad), Ui.Close)
+        Using ui
+            main.mnuGame.PerformClick()
+        End Using
+        Assert.Equal("The deck file could not be read.", ui.Texts(1))
+        Assert.False(main.playMain.InGame)
+        Assert.Empty(Application.OpenForms.OfType(Of Progress)())
+        StartAlone(main:=main)
         Dim play = main.playMain
         Assert.True(play.InGame)
         Assert.Equal(2, play.Game.Bid)
@@ -112,6 +124,16 @@ Public Class GameTests
         End Using
         Assert.Equal("Draw:62", play.lblCards.Text)
         Assert.Equal(3, Cards(play.GameTable.Controls).Length)
+
+        ' Asked for more cards than the deck holds, view and show take what there is.
+        For i = 1 To 11
+            play.mnuDraw5.PerformClick()
+        Next
+        Assert.Equal("Draw:7", play.lblCards.Text)
+        Assert.Equal(7, Listed(AddressOf play.mnuViewBottom.PerformClick, Bid(10)).Length)
+        Using New Ui(Bid(10))
+            play.mnuShowTop.PerformClick()
+        End Using
         main.Close()
     End Sub
 
@@ -132,6 +154,12 @@ Public Class GameTests
         Dim viewer = Application.OpenForms.OfType(Of CardPic)().Single()
         Assert.NotNull(viewer.picCard.Image)
         Assert.Same(frodo.Image, viewer.picCard.Image)
+        ' A failed download is reported on the window's thread.
+        Dim offThread As Boolean
+        AddHandler viewer.stbErrors.Invalidated, Sub() offThread = offThread OrElse viewer.InvokeRequired
+        viewer.CardUrl = "http://127.0.0.1:1/none.jpg"
+        Assert.True(Ui.WaitFor(Function() viewer.stpMain.Text <> "Downloading..."))
+        Assert.False(offThread)
         main.mnuCardView.PerformClick()
         Assert.Empty(Application.OpenForms.OfType(Of CardPic)())
         main.Close()

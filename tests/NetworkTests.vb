@@ -88,11 +88,15 @@ Public Class NetworkTests
     Public Sub ConnectingWindowWithNoHostSaysSoAndKeepsNoClient()
         Dim main = StartupTests.OpenMain()
         Try
-            Dim ui As New Ui(Ui.Close, Ui.Close)
+            Dim ui As New Ui(Ui.Close, Ui.Press("Connect"), Ui.Close)
             Using ui
                 main.mnuConn.PerformClick()
+                ' Closing the dialog makes no attempt.
+                Assert.Single(ui.Texts)
+                Assert.DoesNotContain("Could not connect to Server", main.ctrlChat.rtfChat.Text)
+                main.mnuConn.PerformClick()
             End Using
-            Assert.Equal("Server is not active. Try again.", ui.Texts(1))
+            Assert.Equal("Server is not active. Try again.", ui.Texts(2))
             Assert.Contains("Could not connect to Server", main.ctrlChat.rtfChat.Text)
             Assert.Null(main.CLient)
             Assert.DoesNotContain(" Client", main.Text)
@@ -157,14 +161,14 @@ Public Class NetworkTests
         Dim main = StartupTests.OpenMain()
         Try
             server.UserName = main.UserName
-            Using New Ui(Ui.Close)
+            Using New Ui(Ui.Press("Connect"))
                 main.mnuConn.PerformClick()
             End Using
             Assert.True(Ui.WaitFor(Function() main.CLient Is Nothing))
             Assert.Contains("Please change your UserName and try again", main.ctrlChat.rtfChat.Text)
             Assert.DoesNotContain(" Client", main.Text)
             server.UserName = "Host"
-            Using New Ui(Ui.Close)
+            Using New Ui(Ui.Press("Connect"))
                 main.mnuConn.PerformClick()
             End Using
             Assert.True(atHost.Has("sys:" & main.UserName & " has joined the chat."))

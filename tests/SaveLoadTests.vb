@@ -111,7 +111,7 @@ Public Class SaveLoadTests
         Dim server = NetworkTests.StartServer("Peer")
         Dim main = StartupTests.OpenMain()
         Try
-            Using New Ui(Ui.Close)
+            Using New Ui(Ui.Press("Connect"))
                 main.mnuConn.PerformClick()
             End Using
             Assert.True(Ui.WaitFor(Function() main.Connected))

@@ -43,7 +43,7 @@ Public Class TwoPlayerTests
             host.mnuHost.PerformClick()
             guest = StartupTests.OpenMain()
             guest.UserName = "Ben"
-            Using New Ui(Ui.Close)
+            Using New Ui(Ui.Press("Connect"))
                 guest.mnuConn.PerformClick()
             End Using
             Assert.True(Ui.WaitFor(Function() guest.Connected))
@@ -64,6 +64,7 @@ Public Class TwoPlayerTests
                 host.mnuGame.PerformClick()
                 Assert.True(Ui.WaitFor(Function() host.playMain.InGame AndAlso host.playMain.Game.OppBid = 1 AndAlso guest.playMain.Game.OppBid = 3))
             End Using
+            Assert.Empty(dialogs.OffThread)
             test(host, guest, dialogs.Texts)
         End Sub)
     End Sub
@@ -87,6 +88,9 @@ Public Class TwoPlayerTests
             Assert.True(Ui.WaitFor(Function() host.ctrlChat.rtfChat.Text.Contains("I Bid 3, You bid 1")))
             Assert.Contains("Deck is valid", guest.ctrlChat.rtfChat.Text)
             Dim a = host.playMain, b = guest.playMain
+            ' The opponent's table is changed on its window's thread only.
+            Dim offThread As Boolean
+            AddHandler b.pnlTable.Layout, Sub() offThread = offThread OrElse b.InvokeRequired
 
             a.mnuPlayBearer.PerformClick()
             a.mnuDraw5.PerformClick()
@@ -109,10 +113,15 @@ Public Class TwoPlayerTests
             Assert.True(Ui.WaitFor(Function() Mirror(b, shield) IsNot Nothing))
             shield.mnuBurden.PerformClick()
             Assert.True(Ui.WaitFor(Function() Tokens(Mirror(b, shield)) = 1))
+            ' A click on the card being attached attaches it to nothing, here or there.
+            shield.mnuAttach.PerformClick()
+            Ui.Raise(Surface(shield), "OnClick", EventArgs.Empty)
+            Assert.Null(shield.AttachedTo)
             shield.mnuAttach.PerformClick()
             Ui.Raise(Surface(axeman), "OnClick", EventArgs.Empty)
             Assert.Same(axeman, shield.AttachedTo)
             Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Mirror(b, axeman)))
+            Assert.DoesNotContain(Mirror(b, shield), Mirror(b, shield).AttachedCards.Cast(Of ctrlCard))
             shield.mnuUnattach.PerformClick()
             Assert.True(Ui.WaitFor(Function() Mirror(b, shield).AttachedTo Is Nothing))
             Dim mirrored = Mirror(b, shield)
@@ -129,6 +138,7 @@ Public Class TwoPlayerTests
 
             a.btnMyTurn.PerformClick()
             Assert.True(Ui.WaitFor(Function() b.btnOppFellow.Text = "Hide Fellowship"))
+            Assert.False(offThread)
         End Sub)
     End Sub
 

@@ -15,6 +15,8 @@ Public Class Ui
     Private ReadOnly _seen As New HashSet(Of Form)
     Private WithEvents _timer As New Timer With {.Interval = 30}
     Public ReadOnly Texts As New List(Of String)
+    ''' <summary>The texts of the dialogs that were opened off the window's thread.</summary>
+    Public ReadOnly OffThread As New List(Of String)
 
     Public Sub New(ByVal ParamArray handlers() As Action(Of Form))
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
@@ -50,7 +52,12 @@ Public Class Ui
                 Texts.Add(TextOf(f))
                 Dim handler = _handlers.Dequeue()
                 ' A dialog that a network thread opened is answered on that thread.
-                If f.InvokeRequired Then f.BeginInvoke(New Action(Sub() handler(shown))) Else handler(f)
+                If f.InvokeRequired Then
+                    OffThread.Add(TextOf(f))
+                    f.BeginInvoke(New Action(Sub() handler(shown)))
+                Else
+                    handler(f)
+                End If
                 Return
             End If
         Next

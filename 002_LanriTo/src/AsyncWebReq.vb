@@ -91,7 +91,8 @@ Public Class AsyncWebReq
             count = FromStream.Read(buffer, 0, BUFFER_SIZE)
         End While
 
-        ' Position is left at the end of the copied data.
+        ' Rewound so the handlers read the picture from its first byte.
+        xStream.Position = 0
         Return xStream
     End Function
 

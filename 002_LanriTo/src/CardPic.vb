@@ -78,6 +78,10 @@ Public Class CardPic
     End Sub
 
     Private Sub webReq_AsyncError(ByVal ex As System.Exception) Handles webReq.AsyncError
+        If Me.InvokeRequired Then
+            Me.Invoke(New AsyncWebReq.AsyncErrorEventHandler(AddressOf webReq_AsyncError), New Object() {ex})
+            Exit Sub
+        End If
         stpMain.Text = ex.Message
         mbDownloading = False
     End Sub

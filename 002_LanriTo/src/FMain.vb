@@ -159,6 +159,11 @@ Public Class fMain
                 playMain.Game.DeckPath = dlgOpen.FileName
                 Me.Cursor = Cursors.WaitCursor
                 playMain.Game.StartGame(Me)
+                ' A deck that could not be read ends here, as a cancelled deck dialog does.
+                If playMain.Game.Deck Is Nothing Then
+                    Me.Cursor = Cursors.Default
+                    Exit Sub
+                End If
                 playMain.Deck = playMain.Game.Deck
                 playMain.SaveGame = New SaveGame
                 playMain.SaveGame.Deck = playMain.Game.Deck
@@ -420,6 +425,10 @@ Public Class fMain
     Private Sub GameRequested(ByVal Challenger As String) Handles _Parser.GameRequested
         Dim Res As DialogResult
 
+        If Me.InvokeRequired Then
+            Me.Invoke(New CommandParser.GameRequestedEventHandler(AddressOf GameRequested), New Object() {Challenger})
+            Exit Sub
+        End If
         Res = MessageBox.Show(Me, Challenger & " " & "requests a Game." & Convert.ToChar(13) & "Accept?", Me.Text, MessageBoxButtons.YesNo)
         If Res = DialogResult.Yes Then
             ' Reset order matters: a fresh game, InGame set to True, counters and table
@@ -502,7 +511,11 @@ Public Class fMain
     End Sub
 
     Private Sub CardAttached(ByVal AttachingTo As String, ByVal ToAttach As String) Handles _Parser.CardAttached
-        playMain.AttachCard(AttachingTo, ToAttach)
+        If Me.InvokeRequired Then
+            Me.Invoke(New CommandParser.CardAttachedEventHandler(AddressOf CardAttached), New Object() {AttachingTo, ToAttach})
+        Else
+            playMain.AttachCard(AttachingTo, ToAttach)
+        End If
     End Sub
 
     Private Sub AddBurden() Handles _Parser.AddBurden
@@ -522,7 +535,11 @@ Public Class fMain
     End Sub
 
     Private Sub Discard(ByVal CardID As String, ByVal UniqueID As String) Handles _Parser.Discard
-        playMain.Discard(CardID, UniqueID)
+        If Me.InvokeRequired Then
+            Me.Invoke(New DiscardHandler(AddressOf Discard), New Object() {CardID, UniqueID})
+        Else
+            playMain.Discard(CardID, UniqueID)
+        End If
     End Sub
 
     Private Sub Heal(ByVal UniqueID As String) Handles _Parser.Heal
@@ -563,16 +580,28 @@ Public Class fMain
     End Sub
 
     Private Sub ShowCards(ByVal CardList As String) Handles _Parser.ShowCards
-        playMain.ShowCards(CardList)
+        If Me.InvokeRequired Then
+            Me.Invoke(New CommandParser.ShowCardsEventHandler(AddressOf ShowCards), New Object() {CardList})
+        Else
+            playMain.ShowCards(CardList)
+        End If
     End Sub
 
     Private Sub UnAttach(ByVal ToUnatach As String) Handles _Parser.UnAttach
-        playMain.UnattachCard(ToUnatach)
+        If Me.InvokeRequired Then
+            Me.Invoke(New CommandParser.UnAttachEventHandler(AddressOf UnAttach), New Object() {ToUnatach})
+        Else
+            playMain.UnattachCard(ToUnatach)
+        End If
 
     End Sub
 
     Private Sub SendToDead(ByVal CardID As String, ByVal UniqueId As String) Handles _Parser.SendToDead
-        playMain.SendToDead(CardID, UniqueId)
+        If Me.InvokeRequired Then
+            Me.Invoke(New SendToDeadHandler(AddressOf SendToDead), New Object() {CardID, UniqueId})
+        Else
+            playMain.SendToDead(CardID, UniqueId)
+        End If
 
     End Sub
 

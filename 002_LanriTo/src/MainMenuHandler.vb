@@ -28,7 +28,8 @@ Public Class MainMenuHandler
     Public Sub Connect()
         Dim dlgConnect As New fConnect
 
-        dlgConnect.ShowDialog(oMain)
+        ' Closing the dialog instead of pressing Connect makes no attempt.
+        If dlgConnect.ShowDialog(oMain) <> DialogResult.OK Then Exit Sub
 
         ' A fresh client replaces any previous one. On failure it is reset to Nothing, because
         ' the other actions test CLient for Nothing to decide whether to broadcast.

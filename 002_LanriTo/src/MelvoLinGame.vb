@@ -17,10 +17,12 @@ Public Class MelvoLinGame
 
     ''' <summary>
     ''' DeckPath must be set first. The order is: load the file, build the piles, raise
-    ''' DeckValidate, then shuffle.
+    ''' DeckValidate, then shuffle. A deck that cannot be read leaves Deck as Nothing and builds
+    ''' nothing.
     ''' </summary>
     Public Sub StartGame(ByVal omain As fMain)
         DeserializeDeck()
+        If Me._Deck Is Nothing Then Exit Sub
         Dim oProg As New Progress()
         With oProg
             With .barProgress

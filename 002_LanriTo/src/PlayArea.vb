@@ -67,6 +67,10 @@ Public Class PlayArea
         End If
     End Sub
 
+    Private Sub DeckError() Handles _Game.DeckError
+        MessageBox.Show("The deck file could not be read.", "Invalid file")
+    End Sub
+
 #Region " Properties "
 
     Public Property Game() As MelvoLinGame
@@ -1171,6 +1175,7 @@ Public Class PlayArea
             strLabel = "View bottom"
         End If
         Dim intHowMany As Integer = GetCardCount(strLabel)
+        If intHowMany > _Game.DrawDeck.Count Then intHowMany = _Game.DrawDeck.Count
         Dim Cards As New PlayCardCollection
 
         Dim i As Integer
@@ -1201,6 +1206,7 @@ Public Class PlayArea
             strLabel = "Show bottom"
         End If
         Dim intHowMany As Integer = GetCardCount(strLabel)
+        If intHowMany > _Game.DrawDeck.Count Then intHowMany = _Game.DrawDeck.Count
         Dim i As Integer
         For i = 0 To intHowMany - 1
             If blnTop Then

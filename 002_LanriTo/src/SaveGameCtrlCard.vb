@@ -89,12 +89,14 @@ Public Class SaveGameCtrlCardCollection
         Me._Deck = Deck
     End Sub
 
+    ' The cards' IDs, kept in step with List, so an ID's index here is the card's index there.
     Private Cards As New ArrayList
     Private _Deck As Deck
 
 
     Public Sub Add(ByVal Card As SaveGameCtrlCard)
-        Me.Cards.Add(Card)
+        Me.Cards.Add(Card.ID)
+        Me.List.Add(Card)
     End Sub
 
 

@@ -53,8 +53,8 @@ Public Class SplashScreen
         Me.Close()
         Dim connectForm As New fConnect
         ' ShowDialog blocks until fConnect closes, so its text is read only after the user is
-        ' done.
-        connectForm.ShowDialog(Me.oMain)
+        ' done. Closing it instead of pressing Connect makes no attempt.
+        If connectForm.ShowDialog(Me.oMain) <> DialogResult.OK Then Exit Sub
         ' A fresh client is created for each attempt. It is handed to the play area only if
         ' Connect returns.
         oMain.CLient = New Connect.ConnClient

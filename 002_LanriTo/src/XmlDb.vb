@@ -19,12 +19,12 @@ Public Class XmlDb
     End Sub
 
     ''' <summary>
-    ''' Returns the first node matching xPath, or Nothing when the lookup throws.
+    ''' Returns the first node matching xPath, or Nothing when none matches or the lookup throws.
     ''' </summary>
     Public Function GetNode(ByVal xPath As String) As XmlNode
         Try
             XPIte = XNav.Select(xPath)
-            XPIte.MoveNext()
+            If Not XPIte.MoveNext() Then Return Nothing
             Return CType(XPIte.Current, IHasXmlNode).GetNode
         Catch ex As Exception
             Return Nothing

@@ -703,9 +703,10 @@ Public Class ctrlCard
 
             PlaceAttachedCards()
             Dim sMsg As String
-            ' The message carries the host's UniqueID first, then the attached card's.
+            ' The message carries the host's UniqueID first, then the attached card's. A click on
+            ' the card being attached sends nothing.
             sMsg = "ATTACH@" & _Card.UniqueID & "@" & CardToAttach.MelvoLinCard.UniqueID
-            SendMessage(Connect.eType.Command, sMsg)
+            If Not CardToAttach Is Me Then SendMessage(Connect.eType.Command, sMsg)
         End If
     End Sub
 
@@ -1321,8 +1322,12 @@ Public Class ctrlCard
     End Sub
 
     Private Sub DownloadError(ByVal ex As Exception) Handles webReq.AsyncError
-        btnDownload.Text = "Get Image"
-        btnDownload.Enabled = True
+        If Me.InvokeRequired Then
+            Me.Invoke(New AsyncWebReq.AsyncErrorEventHandler(AddressOf DownloadError), New Object() {ex})
+        Else
+            btnDownload.Text = "Get Image"
+            btnDownload.Enabled = True
+        End If
     End Sub
 
 #End Region

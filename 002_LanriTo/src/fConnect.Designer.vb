@@ -48,7 +48,7 @@ Partial Class fConnect
         '
         'btnConnect
         '
-        Me.btnConnect.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnConnect.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.btnConnect.Location = New System.Drawing.Point(96, 56)
         Me.btnConnect.Name = "btnConnect"
         Me.btnConnect.TabIndex = 2
