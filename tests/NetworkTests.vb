@@ -1,5 +1,6 @@
 Imports System.Collections.Concurrent
 Imports System.IO
+Imports System.Net
 Imports System.Threading
 Imports Connect
 Imports LanriTo
@@ -57,6 +58,10 @@ Public Class NetworkTests
             Assert.True(atHost.Has("msg:Guest:hello"))
             server.BroadCast("CHAT", "hi")
             Assert.True(atClient.Has("msg:Host:hi"))
+            client.BroadCast("CHAT", "Ωμέγα ✓")
+            Assert.True(atHost.Has("msg:Guest:Ωμέγα ✓"))
+            server.BroadCast("CHAT", "Ωμέγα ✓")
+            Assert.True(atClient.Has("msg:Host:Ωμέγα ✓"))
             client.BroadCast("SYSMSG", "Coin Flip is Tails")
             Assert.True(atHost.Has("sys:Guest:Coin Flip is Tails"))
             server.BroadCast("SYSMSG", "Coin Flip is Heads")
@@ -68,6 +73,13 @@ Public Class NetworkTests
 
             client.BroadCast("DISC", " Disconnected")
             Assert.True(atHost.Has("sys:Guest has left the chat."))
+            ' A user whose connection closes leaves too.
+            Using raw As New Sockets.TcpClient("127.0.0.1", 10000)
+                Dim hello = Text.Encoding.Unicode.GetBytes("CONNECT|Raw" & ChrW(13))
+                raw.GetStream().Write(hello, 0, hello.Length)
+                Assert.True(atHost.Has("sys:Raw has joined the chat."))
+            End Using
+            Assert.True(atHost.Has("sys:Raw has left the chat."))
 
             Dim second As New ConnClient
             Dim atSecond As New Heard(second)
@@ -77,8 +89,11 @@ Public Class NetworkTests
             server.StopServer()
             Assert.True(atSecond.Has("sys:Host:You left the chat. Server stopped"))
             Assert.True(atSecond.Has("disconnected"))
-            Assert.True(Ui.WaitFor(Function() File.Exists("MelvoLinErrors.log")))
-            Assert.Contains("ConnServer.DoListen", File.ReadAllText("MelvoLinErrors.log", Text.Encoding.Unicode))
+            Assert.True(Ui.WaitFor(Function() File.Exists("MelvoLinErrors.log") AndAlso
+                                       File.ReadAllText("MelvoLinErrors.log", Text.Encoding.Unicode).Contains("ConnServer.DoListen")))
+            ' Threads that log at the same time each write their entry.
+            Tasks.Parallel.For(0, 100, Sub(i) Call New ErrorLog().Log("Parallel", New InvalidOperationException()))
+            Assert.Equal(100, File.ReadAllText("MelvoLinErrors.log", Text.Encoding.Unicode).Split({"Parallel"}, StringSplitOptions.None).Length - 1)
         Finally
             server.StopServer()
         End Try

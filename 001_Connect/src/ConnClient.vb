@@ -11,6 +11,8 @@ Public Class ConnClient
     Private client As TcpClient
     Private readBuffer(READ_BUFFER_SIZE) As Byte
     Private CmdTxt As New StringBuilder
+    ' Keeps a character's first byte when a read ends between its two bytes.
+    Private decoder As Decoder = Encoding.Unicode.GetDecoder()
     Private disconnecting As Boolean
 
     Public Event ServerDisconnected()
@@ -31,6 +33,7 @@ Public Class ConnClient
             End SyncLock
             If bytesIn < 1 Then
                 MarkAsDisconnected()
+                client.Close()
                 Exit Sub
             End If
             BuildData(readBuffer, bytesIn)
@@ -42,6 +45,7 @@ Public Class ConnClient
             Dim objEr As New ErrorLog
             objEr.Log("ConnClient.DoRead", ex)
             MarkAsDisconnected()
+            client.Close()
         End Try
     End Sub
 
@@ -60,7 +64,8 @@ Public Class ConnClient
         End Try
     End Sub
     Private Sub ProcessCommands(ByVal strMessage As String)
-        Dim msg As String() = strMessage.Split(Convert.ToChar("|"))
+        ' Only the first separator splits, so a message may hold the separator itself.
+        Dim msg As String() = strMessage.Split(New Char() {Convert.ToChar("|")}, 2)
         Select Case msg(0)
             Case Commands.CHAT
                 SetMessage(msg(1))
@@ -126,15 +131,17 @@ Public Class ConnClient
     End Sub
 
     Private Sub BuildData(ByVal bytes() As Byte, ByVal count As Integer)
-        Dim i As Integer
-        For i = 0 To count - 1 Step 2
-            If bytes(i) = 10 Then
+        ' The text arrives as UTF-16, two bytes a character.
+        Dim chars(decoder.GetCharCount(bytes, 0, count) - 1) As Char
+        decoder.GetChars(bytes, 0, count, chars, 0)
+        For Each ch As Char In chars
+            If ch = Convert.ToChar(10) Then
                 Dim objTxt As String
                 objTxt = CmdTxt.ToString
                 ProcessCommands(objTxt)
                 CmdTxt = New StringBuilder
             Else
-                CmdTxt.Append(Convert.ToChar(bytes(i)))
+                CmdTxt.Append(ch)
             End If
         Next
     End Sub

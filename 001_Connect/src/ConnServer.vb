@@ -11,8 +11,11 @@ Public Class ConnServer
     Const PORT_NUM As Integer = 10000
     Const SEPARATOR As String = "|"
     Dim _UserName As String
+    ' Connection threads add and remove users while other threads walk the table, so each
+    ' of those holds a lock on it.
     Private clients As New Hashtable
     Private listener As TcpListener
+    Private stopped As Boolean
     Public Event GotMessage(ByVal Message As String) Implements IConnect.GotMessage
     Public Event GotSysMessage(ByVal Action As String) Implements IConnect.GotSysMessage
     Public Event GotAction(ByVal Action As String) Implements IConnect.GotAction
@@ -47,19 +50,24 @@ Public Class ConnServer
         Dim c As UserConnection
         Dim de As DictionaryEntry
 
-        Dim en As IDictionaryEnumerator = clients.GetEnumerator
-        While en.MoveNext
-            de = CType(en.Current, DictionaryEntry)
-            c = CType((de.Value), UserConnection)
-            If Command = "CHAT" Or Command = "SYSMSG" Then
-                c.SendData(Command & "|" & _UserName & ":" & Message)
-            Else
-                c.SendData(Command & "|" & Message)
-            End If
-        End While
+        SyncLock clients
+            Dim en As IDictionaryEnumerator = clients.GetEnumerator
+            While en.MoveNext
+                de = CType(en.Current, DictionaryEntry)
+                c = CType((de.Value), UserConnection)
+                If Command = "CHAT" Or Command = "SYSMSG" Then
+                    c.SendData(Command & "|" & _UserName & ":" & Message)
+                Else
+                    c.SendData(Command & "|" & Message)
+                End If
+            End While
+        End SyncLock
     End Sub
 
     Public Sub StopServer()
+        ' Stopping the listener ends DoListen with an error that calls this again.
+        If stopped Then Exit Sub
+        stopped = True
         Try
             BroadCast("SYSMSG", "You left the chat. Server stopped")
             BroadCast("DISC", "")
@@ -70,7 +78,8 @@ Public Class ConnServer
     End Sub
 
     Private Sub OnLineReceived(ByVal sender As UserConnection, ByVal data As String)
-        Dim msg As String() = data.Split(Convert.ToChar("|"))
+        ' Only the first separator splits, so a message may hold the separator itself.
+        Dim msg As String() = data.Split(New Char() {Convert.ToChar("|")}, 2)
         Select Case msg(0)
             Case Commands.CONNECT
                 ConnectUser(msg(1), sender)
@@ -92,7 +101,9 @@ Public Class ConnServer
             ReplyToSender(Commands.REFUSE & "|", sender)
         Else
             sender.Name = UserName
-            clients.Add(sender.Name, sender)
+            SyncLock clients
+                clients.Add(sender.Name, sender)
+            End SyncLock
             OnGotSysMessage(UserName & " has joined the chat.")
             ReplyToSender(Commands.JOIN & "|", sender)
             SendToClients(Commands.SYSMSG & "|" & sender.Name & " has joined the chat.", sender)
@@ -101,20 +112,27 @@ Public Class ConnServer
     Private Sub SendToClients(ByVal Message As String, ByVal sender As UserConnection)
         Dim c As UserConnection
         Dim de As DictionaryEntry
-        Dim en As IDictionaryEnumerator = clients.GetEnumerator
-        While en.MoveNext
-            de = CType(en.Current, DictionaryEntry)
-            c = CType((de.Value), UserConnection)
-            If c.Name <> sender.Name Then
-                c.SendData(Message)
-            End If
-        End While
+        SyncLock clients
+            Dim en As IDictionaryEnumerator = clients.GetEnumerator
+            While en.MoveNext
+                de = CType(en.Current, DictionaryEntry)
+                c = CType((de.Value), UserConnection)
+                If c.Name <> sender.Name Then
+                    c.SendData(Message)
+                End If
+            End While
+        End SyncLock
     End Sub
 
     Private Sub DisconnectUser(ByVal sender As UserConnection)
+        ' A refused connection has no name, and one that has already left is not in the table.
+        ' It leaves the table before anyone is told, so a failure while telling cannot repeat it.
+        If sender.Name Is Nothing OrElse clients(sender.Name) IsNot sender Then Exit Sub
+        SyncLock clients
+            clients.Remove(sender.Name)
+        End SyncLock
         OnGotSysMessage(sender.Name & " has left the chat.")
         SendToClients(Commands.SYSMSG & "|" & sender.Name & " has Disconnected.", sender)
-        clients.Remove(sender.Name)
     End Sub
 
     Private Sub OnGotMessage(ByVal Message As String)

@@ -3,21 +3,25 @@ Imports System.Text
 
 Public Class ErrorLog
     Sub Log(ByVal Origin As String, ByVal Ex As Exception)
-        Dim fs As FileStream = New FileStream("MelvoLinErrors.log", FileMode.Append)
-        Try
-            fs.Position = fs.Length
-            '-- Write Origin
-            Dim encodedText As Byte() = Encoding.Unicode.GetBytes(Origin & Char.ConvertFromUtf32(13) & Char.ConvertFromUtf32(10) & Date.Now.ToString)
-            fs.Write(encodedText, 0, encodedText.Length)
+        ' Connection threads log one at a time, since each opens the file for itself.
+        SyncLock GetType(ErrorLog)
+            Dim fs As FileStream = New FileStream("MelvoLinErrors.log", FileMode.Append)
+            Try
+                fs.Position = fs.Length
+                '-- Write Origin
+                Dim encodedText As Byte() = Encoding.Unicode.GetBytes(Origin & Char.ConvertFromUtf32(13) & Char.ConvertFromUtf32(10) & Date.Now.ToString)
+                fs.Write(encodedText, 0, encodedText.Length)
 
-            '-- Write StackTrace
-            Dim Tb As String = Ex.StackTrace.Replace("at", "")
-            Tb = Tb & Char.ConvertFromUtf32(13) & Char.ConvertFromUtf32(10) & "====================================================================="
-            encodedText = Encoding.Unicode.GetBytes(Tb)
-            fs.Write(encodedText, 0, encodedText.Length)
-        Catch
-        Finally
-            fs.Close()
-        End Try
+                '-- Write StackTrace
+                ' Only the word "at" before each frame is dropped.
+                Dim Tb As String = If(Ex.StackTrace, "").Replace(" at ", " ")
+                Tb = Tb & Char.ConvertFromUtf32(13) & Char.ConvertFromUtf32(10) & "====================================================================="
+                encodedText = Encoding.Unicode.GetBytes(Tb)
+                fs.Write(encodedText, 0, encodedText.Length)
+            Catch
+            Finally
+                fs.Close()
+            End Try
+        End SyncLock
     End Sub
 End Class

@@ -9,6 +9,8 @@ Public Class UserConnection
     Private readBuffer(READ_BUFFER_SIZE) As Byte
     Private strName As String
     Private CmdTxt As New StringBuilder
+    ' Keeps a character's first byte when a read ends between its two bytes.
+    Private decoder As Decoder = Encoding.Unicode.GetDecoder()
     Public Event LineReceived(ByVal sender As UserConnection, ByVal Data As String)
 
     Public Sub New(ByVal client As TcpClient, ByVal onLine As LineReceivedEventHandler)
@@ -48,6 +50,9 @@ Public Class UserConnection
                 bytesIn = client.GetStream.EndRead(ar)
             End SyncLock
             If bytesIn < 1 Then
+                ' The user closed the connection: it is closed here too and the user leaves.
+                client.Close()
+                RaiseEvent LineReceived(Me, Commands.DISCONNECT)
                 Exit Sub
             End If
             BuildData(readBuffer, bytesIn)
@@ -59,19 +64,23 @@ Public Class UserConnection
         Catch ex As Exception
             Dim objEr As New ErrorLog
             objEr.Log("UserConn.StreamReceiver", ex)
+            client.Close()
+            RaiseEvent LineReceived(Me, Commands.DISCONNECT)
         End Try
     End Sub
 
     Private Sub BuildData(ByVal bytes() As Byte, ByVal count As Integer)
-        Dim i As Integer
-        For i = 0 To count - 1 Step 2
-            If bytes(i) = 13 Then
+        ' The text arrives as UTF-16, two bytes a character.
+        Dim chars(decoder.GetCharCount(bytes, 0, count) - 1) As Char
+        decoder.GetChars(bytes, 0, count, chars, 0)
+        For Each ch As Char In chars
+            If ch = Convert.ToChar(13) Then
                 Dim objTxt As String
                 objTxt = CmdTxt.ToString
                 RaiseEvent LineReceived(Me, objTxt)
                 CmdTxt = New StringBuilder
             Else
-                CmdTxt.Append(Convert.ToChar(bytes(i)))
+                CmdTxt.Append(ch)
             End If
         Next
     End Sub
