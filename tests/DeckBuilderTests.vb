@@ -77,6 +77,9 @@ Public Class DeckBuilderTests
 
         b.txtFind.Text = "frodo"
         Assert.Equal(2, Shown)
+        ' Wildcards and brackets typed in a search box match themselves.
+        b.txtFind.Text = "a*b ["
+        Assert.Equal(0, Shown)
         b.txtFind.Text = ""
         b.txtSearchText.Text = "burden"
         Assert.Equal(4, Shown)

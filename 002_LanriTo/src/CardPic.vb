@@ -65,7 +65,8 @@ Public Class CardPic
             Dim img As Image = System.Drawing.Image.FromStream(stream)
             img.Save(_ImgLocalPath)
 
-            picCard.Image = img
+            ' A copy, since a picture read from a stream needs the stream, which is closed below.
+            picCard.Image = New Bitmap(img)
             stpMain.Text = "Download Complete"
         Catch ex As Exception
             stpMain.Text = ex.Message

@@ -364,7 +364,7 @@ Partial Public Class DisplaySettings
             ' parent's back colour.
             picPlayColor.BackColor = Nothing
             picHandImage.BackgroundImage = Nothing
-            picHandColor.BackgroundImage = Nothing
+            picHandColor.BackColor = Nothing
         Else
             rdoCatSkins.Checked = False
             rdoCatCustom.Checked = True

@@ -364,7 +364,7 @@ Partial Public Class DisplaySettings
             ' than picking black.
             picPlayColor.BackColor = Nothing
             picHandImage.BackgroundImage = Nothing
-            picHandColor.BackgroundImage = Nothing
+            picHandColor.BackColor = Nothing
         Else
             rdoCatSkins.Checked = False
             rdoCatCustom.Checked = True

@@ -364,7 +364,8 @@ Partial Public Class DisplaySettings
             oGraphics.DrawString(text, Me.cboPlayAreaTile.Font, oText, e.Bounds.Left + visibleImg.Width + 5, e.Bounds.Top)
 
         End If
-
+        oBrush.Dispose()
+        oText.Dispose()
     End Sub
 
 
@@ -396,8 +397,8 @@ Partial Public Class DisplaySettings
         ' index.
         If e.Index = Convert.ToInt32(XmlSettings.PlayingAreaTypeColor) Then
             oGraphics.FillRectangle(oBrush, e.Bounds)
-            oGraphics.DrawRectangle(lpen, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
             oGraphics.FillRectangle(oColorBrush, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
+            oGraphics.DrawRectangle(lpen, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
             ' This draws with cboPlayAreaTile's font, so changing that control's font also changes
             ' this list's text.
             oGraphics.DrawString(text, Me.cboPlayAreaTile.Font, oTextBrush, e.Bounds.Left + 40, e.Bounds.Top)
@@ -411,7 +412,10 @@ Partial Public Class DisplaySettings
             oGraphics.DrawString(text, Me.cboPlayAreaTile.Font, oTextBrush, e.Bounds.Left + 40, e.Bounds.Top)
 
         End If
-
+        oBrush.Dispose()
+        oTextBrush.Dispose()
+        oColorBrush.Dispose()
+        lpen.Dispose()
     End Sub
 
 
@@ -447,6 +451,8 @@ Partial Public Class DisplaySettings
             oGraphics.DrawString(text, Me.cboHandTile.Font, oText, e.Bounds.Left + visibleImg.Width + 5, e.Bounds.Top)
 
         End If
+        oBrush.Dispose()
+        oText.Dispose()
     End Sub
 
     ''' <summary>
@@ -474,8 +480,8 @@ Partial Public Class DisplaySettings
         ' The row is highlighted only when the saved hand colour index equals this item's index.
         If e.Index = Convert.ToInt32(XmlSettings.HandAreaTypeColor) Then
             oGraphics.FillRectangle(oBrush, e.Bounds)
-            oGraphics.DrawRectangle(lpen, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
             oGraphics.FillRectangle(oColorBrush, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
+            oGraphics.DrawRectangle(lpen, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
             oGraphics.DrawString(text, Me.cboHandTile.Font, oTextBrush, e.Bounds.Left + 40, e.Bounds.Top)
         Else
             oGraphics.FillRectangle(oColorBrush, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
@@ -485,7 +491,10 @@ Partial Public Class DisplaySettings
             oGraphics.DrawString(text, Me.cboHandTile.Font, oTextBrush, e.Bounds.Left + 40, e.Bounds.Top)
 
         End If
-
+        oBrush.Dispose()
+        oTextBrush.Dispose()
+        oColorBrush.Dispose()
+        lpen.Dispose()
     End Sub
 
 

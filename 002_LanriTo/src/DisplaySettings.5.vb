@@ -34,11 +34,10 @@ Partial Public Class DisplaySettings
             ' saved setting is therefore an index into the same colour list.
             If e.Index = Convert.ToInt32(XmlSettings.chatBackground) Then
                 g.FillRectangle(fillBrush, e.Bounds)
-                ' Order matters here. The fill is painted after the outline, so it covers the
-                ' outline's top and left edges. In the other branch the outline goes on top and
-                ' stays whole.
-                g.DrawRectangle(outline, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
+                ' Order matters here. The outline is drawn after the fill, as in the other branch,
+                ' so all four of its edges stay visible.
                 g.FillRectangle(colorBrush, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
+                g.DrawRectangle(outline, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
 
 
                 ' Text starts at Left + 40: the swatch spans Left + 5 to Left + 35, which leaves a
@@ -52,6 +51,10 @@ Partial Public Class DisplaySettings
                 g.DrawString(name, cboChatArea.Font, textBrush, e.Bounds.Left + 40, e.Bounds.Top)
 
             End If
+            fillBrush.Dispose()
+            colorBrush.Dispose()
+            textBrush.Dispose()
+            outline.Dispose()
         End If
 
     End Sub
@@ -82,13 +85,17 @@ Partial Public Class DisplaySettings
             'change the font colors
             If e.Index = Convert.ToInt32(XmlSettings.chatFont) Then
                 g.FillRectangle(fillBrush, e.Bounds)
-                g.DrawRectangle(outline, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
                 g.FillRectangle(colorBrush, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
+                g.DrawRectangle(outline, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
             Else
                 g.FillRectangle(colorBrush, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
                 g.DrawRectangle(outline, e.Bounds.Left + 5, e.Bounds.Top + 1, 30, 12)
             End If
 
+            fillBrush.Dispose()
+            colorBrush.Dispose()
+            textBrush.Dispose()
+            outline.Dispose()
         End If
 
     End Sub
@@ -175,7 +182,7 @@ Partial Public Class DisplaySettings
         picPlayColor.BackColor = Nothing
 
         picHandImage.BackgroundImage = Nothing
-        picHandColor.BackgroundImage = Nothing
+        picHandColor.BackColor = Nothing
 
         ' The previews are cleared because they only show custom choices.
         XmlSettings.GraphicsChoice = "Skins"
@@ -255,9 +262,12 @@ Partial Public Class DisplaySettings
             picPlayColor.Enabled = True
             txtPlayAreaFile.Enabled = False
             btnPlayAreaFile.Enabled = False
-            If nochange = False Then
-                PlayMat.pnlTable.BackgroundImage = Image.FromFile("images/Skins/backgrounds/" & backImages(cboPlayAreaTile.SelectedIndex))
-            End If
+            Try
+                If nochange = False Then
+                    PlayMat.pnlTable.BackgroundImage = Image.FromFile("images/Skins/backgrounds/" & backImages(cboPlayAreaTile.SelectedIndex))
+                End If
+            Catch ex As Exception
+            End Try
             XmlSettings.PlayingAreaType = "Tile"
         End If
     End Sub

@@ -45,10 +45,9 @@ Partial Public Class FileName
     Dim oMain As fMain
 
     ''' <summary>
-    ''' This handles Activated, so it runs each time the form regains focus and reloads LastSave
-    ''' into the box.
+    ''' Runs once when the form loads, so a name typed since is kept when the form regains focus.
     ''' </summary>
-    Private Sub FileName_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+    Private Sub FileName_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Load filename and select it ready to change.
         txtFileName.Text = XmlSettings.LastSave
         txtFileName.SelectAll()

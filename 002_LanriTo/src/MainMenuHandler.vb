@@ -401,6 +401,7 @@ Public Class MainMenuHandler
             End If
         End If
 
+        Dim Progress As Progress = Nothing
         Try
             LoadGame = New SaveGame
 
@@ -427,7 +428,7 @@ Public Class MainMenuHandler
             ' looked up with GetCard.
             oMain.playMain.Game.LoadGame(LoadGame.Deck, LoadGame.DrawDeck, LoadGame.Sites)
 
-            Dim Progress As New Progress
+            Progress = New Progress
 
             Progress.barProgress.BackColor = Color.LimeGreen
             Progress.barProgress.ForeColor = Color.Black
@@ -567,6 +568,8 @@ Public Class MainMenuHandler
                 stAttachedTo = LoadGame.AttachedTo.Item(I).ToString
                 If stAttachedTo <> "wibble" Then
                     'Get the Main Card and the Attached Card from the sAttachedTo value
+                    copPlayerCard = Nothing
+                    copOppCard = Nothing
                     For Each oControl As Control In oMain.playMain.pnlTable.Controls
                         If TypeOf oControl Is ctrlCard Then
                             If CType(oControl, ctrlCard)._Card.UniqueID.ToString = stUniqueID Then
@@ -577,9 +580,11 @@ Public Class MainMenuHandler
                             End If
                         End If
                     Next
-                    'Attach them
-                    copPlayerCard.AttachedTo = copOppCard
-                    copOppCard.PlaceAttachedCards()
+                    'Attach them, when both are on the table
+                    If copPlayerCard IsNot Nothing AndAlso copOppCard IsNot Nothing Then
+                        copPlayerCard.AttachedTo = copOppCard
+                        copOppCard.PlaceAttachedCards()
+                    End If
                 End If
                 Progress.barProgress.PerformStep()
             Next
@@ -612,6 +617,8 @@ Public Class MainMenuHandler
 
         Catch e As Exception
             LoadGame = Nothing
+            oMain.Cursor = Cursors.Default
+            If Progress IsNot Nothing Then Progress.Close()
             MessageBox.Show(e.Message & If(e.InnerException Is Nothing, "", e.InnerException.ToString))
             ' Closes the stream when the failure came before the Close that follows
             ' deserializing.

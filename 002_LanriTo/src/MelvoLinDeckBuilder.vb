@@ -553,6 +553,18 @@ Public Class MelvoLinDeckBuilder
         SetCardFilter()
     End Sub
 
+    ''' <summary>
+    ''' The text trimmed, with each character that LIKE reads as a wildcard or a bracket put in
+    ''' brackets, so that it matches itself: "a*b" gives "a[*]b".
+    ''' </summary>
+    Private Shared Function LikeText(ByVal Text As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ch As Char In Text.Trim()
+            If "*%[]".IndexOf(ch) >= 0 Then sb.Append("[" & ch & "]") Else sb.Append(ch)
+        Next
+        Return sb.ToString
+    End Function
+
     Private Sub SetCardFilter()
         Dim canAlter As Boolean
         Dim sFilter As String = ""
@@ -585,56 +597,57 @@ Public Class MelvoLinDeckBuilder
             If chkCombine.Checked Then
                 If canAlter Then sFilter += " AND "
                 ' Apostrophes are removed because each value is placed inside '...' in the
-                ' RowFilter. The cleaned text is written back into the box.
+                ' RowFilter. The cleaned text is written back into the box, and LikeText makes
+                ' its wildcards and brackets match themselves.
                 Dim Tittle As String = txtFind.Text.Replace("'", "")
-                sFilter = sFilter + "Tittle LIKE '*" + Tittle.Trim() + "*'"
+                sFilter = sFilter + "Tittle LIKE '*" + LikeText(Tittle) + "*'"
                 txtFind.Text = Tittle
 
                 Dim Text As String = txtSearchText.Text.Replace("'", "")
-                sFilter = sFilter + " AND Text LIKE '*" + Text.Trim() + "*'"
+                sFilter = sFilter + " AND Text LIKE '*" + LikeText(Text) + "*'"
                 txtSearchText.Text = Text
 
                 Dim Twilight As String = txtSearchTwilight.Text.Replace("'", "")
                 ' LIKE '*x*' matches as text, so a search for 1 also finds 10 or 12.
-                sFilter = sFilter + " AND Twilight LIKE '*" + Twilight.Trim() + "*'"
+                sFilter = sFilter + " AND Twilight LIKE '*" + LikeText(Twilight) + "*'"
                 txtSearchTwilight.Text = Twilight
 
                 Dim Strength As String = txtSearchStrength.Text.Replace("'", "")
-                sFilter = sFilter + " AND Strength LIKE '*" + Strength.Trim() + "*'"
+                sFilter = sFilter + " AND Strength LIKE '*" + LikeText(Strength) + "*'"
                 txtSearchStrength.Text = Strength
 
                 Dim Vitality As String = txtSearchVitality.Text.Replace("'", "")
-                sFilter = sFilter + " AND Vitality LIKE '*" + Vitality.Trim() + "*'"
+                sFilter = sFilter + " AND Vitality LIKE '*" + LikeText(Vitality) + "*'"
                 txtSearchVitality.Text = Vitality
 
                 Dim SigSiteNo As String = txtSearchSN.Text.Replace("'", "")
-                sFilter = sFilter + " AND Signet_SiteNumber LIKE '*" + SigSiteNo.Trim() + "*'"
+                sFilter = sFilter + " AND Signet_SiteNumber LIKE '*" + LikeText(SigSiteNo) + "*'"
                 txtSearchSN.Text = SigSiteNo
             End If
         Else
 
             Dim Tittle As String = txtFind.Text.Replace("'", "")
-            sFilter = "Tittle LIKE '*" + Tittle.Trim() + "*'"
+            sFilter = "Tittle LIKE '*" + LikeText(Tittle) + "*'"
             txtFind.Text = Tittle
 
             Dim Text As String = txtSearchText.Text.Replace("'", "")
-            sFilter = sFilter + " AND Text LIKE '*" + Text.Trim() + "*'"
+            sFilter = sFilter + " AND Text LIKE '*" + LikeText(Text) + "*'"
             txtSearchText.Text = Text
 
             Dim Twilight As String = txtSearchTwilight.Text.Replace("'", "")
-            sFilter = sFilter + " AND Twilight LIKE '*" + Twilight.Trim() + "*'"
+            sFilter = sFilter + " AND Twilight LIKE '*" + LikeText(Twilight) + "*'"
             txtSearchTwilight.Text = Twilight
 
             Dim Strength As String = txtSearchStrength.Text.Replace("'", "")
-            sFilter = sFilter + " AND Strength LIKE '*" + Strength.Trim() + "*'"
+            sFilter = sFilter + " AND Strength LIKE '*" + LikeText(Strength) + "*'"
             txtSearchStrength.Text = Strength
 
             Dim Vitality As String = txtSearchVitality.Text.Replace("'", "")
-            sFilter = sFilter + " AND Vitality LIKE '*" + Vitality.Trim() + "*'"
+            sFilter = sFilter + " AND Vitality LIKE '*" + LikeText(Vitality) + "*'"
             txtSearchVitality.Text = Vitality
 
             Dim SigSiteNo As String = txtSearchSN.Text.Replace("'", "")
-            sFilter = sFilter + " AND Signet_SiteNumber LIKE '*" + SigSiteNo.Trim() + "*'"
+            sFilter = sFilter + " AND Signet_SiteNumber LIKE '*" + LikeText(SigSiteNo) + "*'"
             txtSearchSN.Text = SigSiteNo
 
         End If

@@ -570,6 +570,7 @@ Public Class PlayArea
                 ' Cards are matched by UniqueID within the given pile only.
                 If Card.MelvoLinCard.UniqueID = UniqueID Then
                     pnlOwner.Controls.Remove(Card)
+                    _CardsInTable.Remove(Card)
                     Card.Dispose()
                     CheckFront(pnlOwner)
                 End If
@@ -849,7 +850,8 @@ Public Class PlayArea
         frmCount.SetLabel(Label)
         ' The dialog is modal, so Count is read only after it closes.
         frmCount.ShowDialog(Me)
-        Return frmCount.Count
+        GetCardCount = frmCount.Count
+        frmCount.Dispose()
 
     End Function
     Friend Sub ShowSearch(ByVal Cards As PlayCardCollection, ByVal Pile As ePile, ByVal Viewing As Boolean, ByVal CanShuffle As Boolean)
@@ -862,12 +864,14 @@ Public Class PlayArea
         ' ShowDialog blocks, so callers send their "stops viewing" message only after the dialog
         ' closes.
         frmSearch.ShowDialog(Me)
+        frmSearch.Dispose()
 
     End Sub
     Friend Sub ShowSiteStack(ByVal Sites As ArrayList)
         Dim frmSiteStack As New SiteStack(Me)
         frmSiteStack.Sites = Sites
         frmSiteStack.ShowDialog(Me)
+        frmSiteStack.Dispose()
     End Sub
     Private Sub CheckFront(ByVal ctrl As Control)
         'if pile is empty display label so you can send cards to this pile

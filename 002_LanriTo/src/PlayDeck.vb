@@ -31,9 +31,12 @@
     ''' loop bound is fixed at the starting count. DrawDeck then returns the new collection, and the
     ''' old one is left empty.
     ''' </summary>
+    ' One generator for every shuffle: new ones made within the same clock tick would repeat
+    ' the same order.
+    Private Shared Ran As New Random
+
     Public Sub Shuffle()
         Dim Ransom As New PlayCardCollection
-        Dim Ran As New Random
         Dim I As Integer
         Dim Idx As Integer
         Dim Card As PlayCard

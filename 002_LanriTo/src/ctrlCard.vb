@@ -438,6 +438,7 @@ Public Class ctrlCard
             Me.Controls.Remove(ctrlCnav)
             _Burdens.Remove(ctrlCnav)
             ctrlCnav.Dispose()
+            ttpText.SetToolTip(Me, tip & vbNewLine & _Burdens.Count.ToString() & " Burdens/Tokens")
 
         End If
     End Sub
@@ -600,6 +601,7 @@ Public Class ctrlCard
 
     Public Sub LiberateSite()
         Me.Controls.Remove(_SiteCont)
+        _SiteCont.Dispose()
         _SiteCont = Nothing
     End Sub
 
@@ -731,6 +733,7 @@ Public Class ctrlCard
 
             Dim rectFont As RectangleF = New RectangleF(0, 0, textSize.Width, textSize.Height)
             e.Graphics.DrawString(tittle, Me.Font, textBrush, rectFont)
+            textBrush.Dispose()
         End If
 
         MyBase.OnPaint(e)
@@ -1309,7 +1312,8 @@ Public Class ctrlCard
                 szFile = XmlSettings.Images & szFileName
                 newImg = Image.FromStream(stream)
                 newImg.Save(szFile)
-                _Card.Image = newImg
+                ' A copy, since a picture read from a stream needs the stream, which is closed below.
+                _Card.Image = New Bitmap(newImg)
 
                 InitializeCard(True)
             Catch ex As Exception
