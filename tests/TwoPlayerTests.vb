@@ -206,6 +206,7 @@ Public Class TwoPlayerTests
     Public Sub DraggingSendingToHandOrDeckAndShowingTheHandAreSeenByTheOpponent()
         WithGame(Sub(host, guest, texts)
             Dim a = host.playMain, b = guest.playMain
+            Assert.Empty(GameTests.Listed(AddressOf a.mnuShowHand.PerformClick))
             Dim archer = Take(a, "1_2")
             Dim guard = Take(a, "1_4")
             Dim ranger = Take(a, "1_3")

@@ -595,9 +595,9 @@ Public Class PlayArea
     Public Sub ShowCards(ByVal CardList As String)
 
         Dim Temp As String = CardList
-        ' CardList holds card IDs separated by ";", as built by the SHOW messages. The cards are
-        ' shown read-only and cannot be shuffled.
-        Dim Cards As String() = Temp.Split(Convert.ToChar(";"))
+        ' CardList holds card IDs separated by ";", as built by the SHOW messages, and is empty
+        ' for an empty hand. The cards are shown read-only and cannot be shuffled.
+        Dim Cards As String() = Temp.Split(New Char() {Convert.ToChar(";")}, StringSplitOptions.RemoveEmptyEntries)
         Dim Search As New PlayCardCollection
         Dim i As Integer
         For i = 0 To Cards.GetUpperBound(0)
