@@ -26,15 +26,15 @@
         End Get
     End Property
 
+    ' One generator for every shuffle: new ones made within the same clock tick would repeat
+    ' the same order.
+    Private Shared Ran As New Random
+
     ''' <summary>
     ''' Moves cards one at a time, picked at random, into a new pile until the old one is empty. The
     ''' loop bound is fixed at the starting count. DrawDeck then returns the new collection, and the
     ''' old one is left empty.
     ''' </summary>
-    ' One generator for every shuffle: new ones made within the same clock tick would repeat
-    ' the same order.
-    Private Shared Ran As New Random
-
     Public Sub Shuffle()
         Dim Ransom As New PlayCardCollection
         Dim I As Integer
