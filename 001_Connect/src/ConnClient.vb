@@ -19,13 +19,12 @@ Public Class ConnClient
     Public Event GotMessage(ByVal Message As String) Implements IConnect.GotMessage
     Public Event GotConnected()
     Public Event GotAction(ByVal Action As String) Implements IConnect.GotAction
-    Public Event GotSysMessage(ByVal Action As String) Implements IConnect.GotSysMessage
+    Public Event GotSysMessage(ByVal Message As String) Implements IConnect.GotSysMessage
 
     Public Sub New()
         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
     End Sub
     Public Sub DoRead(ByVal ar As IAsyncResult)
-        Dim strData As String
         Try
             Dim bytesIn As Integer
             SyncLock client.GetStream
@@ -50,14 +49,14 @@ Public Class ConnClient
     End Sub
 
     Public Sub BroadCast(ByVal Command As String, ByVal Message As String) Implements IConnect.BroadCast
-        SendData(Command & "|" & Message)
+        SendData(Command & SEPARATOR & Message)
     End Sub
 
     Public Sub Connect(ByVal sServer As String, ByVal sUser As String)
         Try
             client = New TcpClient(sServer, PORT_NUM)
             client.GetStream.BeginRead(readBuffer, 0, READ_BUFFER_SIZE, AddressOf DoRead, Nothing)
-            SendData(Commands.CONNECT & "|" & sUser)
+            SendData(Commands.CONNECT & SEPARATOR & sUser)
         Catch ex As Exception
             OnGotSysMessage("Could not connect to Server")
             Throw New ServerNotActiveException
@@ -65,7 +64,7 @@ Public Class ConnClient
     End Sub
     Private Sub ProcessCommands(ByVal strMessage As String)
         ' Only the first separator splits, so a message may hold the separator itself.
-        Dim msg As String() = strMessage.Split(New Char() {Convert.ToChar("|")}, 2)
+        Dim msg As String() = strMessage.Split(New Char() {Convert.ToChar(SEPARATOR)}, 2)
         Select Case msg(0)
             Case Commands.CHAT
                 SetMessage(msg(1))
@@ -87,7 +86,7 @@ Public Class ConnClient
     Private Sub SendData(ByVal data As String)
         Try
             SyncLock client.GetStream
-                Dim dataBytes() As Byte = System.Text.Encoding.Unicode.GetBytes(System.Convert.ToString(data & Char.ConvertFromUtf32(13)))
+                Dim dataBytes() As Byte = Encoding.Unicode.GetBytes(data & vbCr)
                 Dim networkStream As NetworkStream = client.GetStream
                 networkStream.Write(dataBytes, 0, dataBytes.Length)
                 networkStream.Flush()
@@ -135,10 +134,8 @@ Public Class ConnClient
         Dim chars(decoder.GetCharCount(bytes, 0, count) - 1) As Char
         decoder.GetChars(bytes, 0, count, chars, 0)
         For Each ch As Char In chars
-            If ch = Convert.ToChar(10) Then
-                Dim objTxt As String
-                objTxt = CmdTxt.ToString
-                ProcessCommands(objTxt)
+            If ch = ControlChars.Lf Then
+                ProcessCommands(CmdTxt.ToString)
                 CmdTxt = New StringBuilder
             Else
                 CmdTxt.Append(ch)

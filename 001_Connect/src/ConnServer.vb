@@ -17,7 +17,7 @@ Public Class ConnServer
     Private listener As TcpListener
     Private stopped As Boolean
     Public Event GotMessage(ByVal Message As String) Implements IConnect.GotMessage
-    Public Event GotSysMessage(ByVal Action As String) Implements IConnect.GotSysMessage
+    Public Event GotSysMessage(ByVal Message As String) Implements IConnect.GotSysMessage
     Public Event GotAction(ByVal Action As String) Implements IConnect.GotAction
 
     Public Sub New()
@@ -54,11 +54,11 @@ Public Class ConnServer
             Dim en As IDictionaryEnumerator = clients.GetEnumerator
             While en.MoveNext
                 de = CType(en.Current, DictionaryEntry)
-                c = CType((de.Value), UserConnection)
-                If Command = "CHAT" Or Command = "SYSMSG" Then
-                    c.SendData(Command & "|" & _UserName & ":" & Message)
+                c = CType(de.Value, UserConnection)
+                If Command = Commands.CHAT Or Command = Commands.SYSMSG Then
+                    c.SendData(Command & SEPARATOR & _UserName & ":" & Message)
                 Else
-                    c.SendData(Command & "|" & Message)
+                    c.SendData(Command & SEPARATOR & Message)
                 End If
             End While
         End SyncLock
@@ -69,8 +69,8 @@ Public Class ConnServer
         If stopped Then Exit Sub
         stopped = True
         Try
-            BroadCast("SYSMSG", "You left the chat. Server stopped")
-            BroadCast("DISC", "")
+            BroadCast(Commands.SYSMSG, "You left the chat. Server stopped")
+            BroadCast(Commands.DISCONNECT, "")
         Catch
         Finally
             listener.Stop()
@@ -79,7 +79,7 @@ Public Class ConnServer
 
     Private Sub OnLineReceived(ByVal sender As UserConnection, ByVal data As String)
         ' Only the first separator splits, so a message may hold the separator itself.
-        Dim msg As String() = data.Split(New Char() {Convert.ToChar("|")}, 2)
+        Dim msg As String() = data.Split(New Char() {Convert.ToChar(SEPARATOR)}, 2)
         Select Case msg(0)
             Case Commands.CONNECT
                 ConnectUser(msg(1), sender)
@@ -98,15 +98,15 @@ Public Class ConnServer
     End Sub
     Private Sub ConnectUser(ByVal UserName As String, ByVal sender As UserConnection)
         If clients.ContainsKey(UserName) Or _UserName = UserName Then
-            ReplyToSender(Commands.REFUSE & "|", sender)
+            ReplyToSender(Commands.REFUSE & SEPARATOR, sender)
         Else
             sender.Name = UserName
             SyncLock clients
                 clients.Add(sender.Name, sender)
             End SyncLock
             OnGotSysMessage(UserName & " has joined the chat.")
-            ReplyToSender(Commands.JOIN & "|", sender)
-            SendToClients(Commands.SYSMSG & "|" & sender.Name & " has joined the chat.", sender)
+            ReplyToSender(Commands.JOIN & SEPARATOR, sender)
+            SendToClients(Commands.SYSMSG & SEPARATOR & sender.Name & " has joined the chat.", sender)
         End If
     End Sub
     Private Sub SendToClients(ByVal Message As String, ByVal sender As UserConnection)
@@ -116,7 +116,7 @@ Public Class ConnServer
             Dim en As IDictionaryEnumerator = clients.GetEnumerator
             While en.MoveNext
                 de = CType(en.Current, DictionaryEntry)
-                c = CType((de.Value), UserConnection)
+                c = CType(de.Value, UserConnection)
                 If c.Name <> sender.Name Then
                     c.SendData(Message)
                 End If
@@ -132,7 +132,7 @@ Public Class ConnServer
             clients.Remove(sender.Name)
         End SyncLock
         OnGotSysMessage(sender.Name & " has left the chat.")
-        SendToClients(Commands.SYSMSG & "|" & sender.Name & " has Disconnected.", sender)
+        SendToClients(Commands.SYSMSG & SEPARATOR & sender.Name & " has Disconnected.", sender)
     End Sub
 
     Private Sub OnGotMessage(ByVal Message As String)
@@ -149,11 +149,11 @@ Public Class ConnServer
 
     Private Sub GotChat(ByVal message As String, ByVal sender As UserConnection)
         OnGotMessage(sender.Name & ":" & message)
-        SendToClients(Commands.CHAT & "|" & sender.Name & ": " & message, sender)
+        SendToClients(Commands.CHAT & SEPARATOR & sender.Name & ": " & message, sender)
     End Sub
 
     Private Sub GotSysMsg(ByVal message As String, ByVal sender As UserConnection)
         OnGotSysMessage(sender.Name & ":" & message)
-        SendToClients(Commands.SYSMSG & "|" & sender.Name & ": " & message, sender)
+        SendToClients(Commands.SYSMSG & SEPARATOR & sender.Name & ": " & message, sender)
     End Sub
 End Class

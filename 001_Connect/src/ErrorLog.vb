@@ -9,14 +9,14 @@ Public Class ErrorLog
             Try
                 fs.Position = fs.Length
                 '-- Write Origin
-                Dim encodedText As Byte() = Encoding.Unicode.GetBytes(Origin & Char.ConvertFromUtf32(13) & Char.ConvertFromUtf32(10) & Date.Now.ToString)
+                Dim encodedText As Byte() = Encoding.Unicode.GetBytes(Origin & vbCrLf & Date.Now.ToString)
                 fs.Write(encodedText, 0, encodedText.Length)
 
                 '-- Write StackTrace
                 ' Only the word "at" before each frame is dropped.
-                Dim Tb As String = If(Ex.StackTrace, "").Replace(" at ", " ")
-                Tb = Tb & Char.ConvertFromUtf32(13) & Char.ConvertFromUtf32(10) & "====================================================================="
-                encodedText = Encoding.Unicode.GetBytes(Tb)
+                Dim trace As String = If(Ex.StackTrace, "").Replace(" at ", " ")
+                trace = trace & vbCrLf & "====================================================================="
+                encodedText = Encoding.Unicode.GetBytes(trace)
                 fs.Write(encodedText, 0, encodedText.Length)
             Catch
             Finally

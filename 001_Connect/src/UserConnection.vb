@@ -31,7 +31,7 @@ Public Class UserConnection
         Try
             '-- Ensure that only one thread sends data at a time
             SyncLock client.GetStream
-                Dim dataBytes() As Byte = System.Text.Encoding.Unicode.GetBytes(System.Convert.ToString(Data & Char.ConvertFromUtf32(10)))
+                Dim dataBytes() As Byte = Encoding.Unicode.GetBytes(Data & vbLf)
                 Dim networkStream As NetworkStream = client.GetStream
                 networkStream.Write(dataBytes, 0, dataBytes.Length)
                 networkStream.Flush()
@@ -43,7 +43,6 @@ Public Class UserConnection
 
     End Sub
     Private Sub StreamReceiver(ByVal ar As IAsyncResult)
-        Dim strData As String
         Try
             Dim bytesIn As Integer
             SyncLock client.GetStream
@@ -74,10 +73,8 @@ Public Class UserConnection
         Dim chars(decoder.GetCharCount(bytes, 0, count) - 1) As Char
         decoder.GetChars(bytes, 0, count, chars, 0)
         For Each ch As Char In chars
-            If ch = Convert.ToChar(13) Then
-                Dim objTxt As String
-                objTxt = CmdTxt.ToString
-                RaiseEvent LineReceived(Me, objTxt)
+            If ch = ControlChars.Cr Then
+                RaiseEvent LineReceived(Me, CmdTxt.ToString)
                 CmdTxt = New StringBuilder
             Else
                 CmdTxt.Append(ch)
