@@ -79,81 +79,81 @@ Public Class CommandParser
     End Sub
 
     Public Sub Parse(ByVal Command As String)
-        Dim ParsedString As String() = Command.Split(Convert.ToChar("@"))
+        Dim ParsedString As String() = Command.Split(Convert.ToChar(Actions.CMDSEP))
 
 
         System.Diagnostics.Debug.WriteLine("Parse:" + Command)
 
         Select Case ParsedString(0)
-            Case "GAME" 'Command: GAME(game requested), Params: Name(player who challenged)
+            Case Actions.GAME 'Command: GAME(game requested), Params: Name(player who challenged)
                 OnNewGame(ParsedString(1))
-            Case "ACCEPT" 'Command: ACCEPT(game accepted)
+            Case Actions.ACCEPT 'Command: ACCEPT(game accepted)
                 OnAcceptGame()
-            Case "BID" 'Command: BID(bid received)
+            Case Actions.BID 'Command: BID(bid received)
                 OnOppBidReceived(ParsedString(1))
-            Case "REFUSE"
+            Case Actions.REFUSE
                 MessageBox.Show("Game Refused")
-            Case "END"
+            Case Actions.ENDGAME
                 MessageBox.Show("Game End")
-            Case "READY" 'game ready to start
+            Case Actions.READY 'game ready to start
                 OnGameReady()
-            Case "PLAY" 'Command: PLAY(move card to play area)
+            Case Actions.PLAY 'Command: PLAY(move card to play area)
                 OnCardPlayed(ParsedString(1), ParsedString(2)) 'Params: CardID, UniqueID
-            Case "MOVE" 'move card
+            Case Actions.MOVE 'move card
                 OnCardMoved(ParsedString(1), ParsedString(2)) 'Parameters: UniqueId, Location
-            Case "SITE" 'Command: SITE(site played)
+            Case Actions.SITE 'Command: SITE(site played)
                 OnSitePlayed(ParsedString(1), ParsedString(2)) 'Parameters: SiteNumber, SiteID
-            Case "ATTACH" 'Command: ATTACH(attachment)
+            Case Actions.ATTACH 'Command: ATTACH(attachment)
                 OnCardAttached(ParsedString(1), ParsedString(2)) 'Parameters: attached to(uniqueid), attachment(uniqueid)
-            Case "WOUND" 'Command: WOUND(add wound)
+            Case Actions.WOUND 'Command: WOUND(add wound)
                 OnWoundAdded(ParsedString(1)) 'parameters: UniqueId
-            Case "BURDEN" 'Command: BURDEN(add burden)
+            Case Actions.BURDEN 'Command: BURDEN(add burden)
                 OnBurdenAdded()
-            Case "DISCARD" 'Command: DISCARD(card discarded)
+            Case Actions.DISCARD 'Command: DISCARD(card discarded)
                 OnDiscard(ParsedString(1), ParsedString(2)) 'Parameters: CardId, UniqueId
-            Case "REMBURDEN" 'Command: REMBURDEN(remove burden)
+            Case Actions.REMBURDEN 'Command: REMBURDEN(remove burden)
                 OnBurdenRemove()
-            Case "HEAL" 'Command: HEAL(heal wound)
+            Case Actions.HEAL 'Command: HEAL(heal wound)
                 OnHeal(ParsedString(1)) 'Parameters: UniqueId
-            Case "REMOVE" 'Remove card from character to pile etc.
+            Case Actions.REMOVE 'Remove card from character to pile etc.
                 OnCardRemove(ParsedString(1), ParsedString(2)) ' Location, UniqueID
-            Case "SHOW" 'Show selected cards from pile
+            Case Actions.SHOW 'Show selected cards from pile
                 OnShowCards(ParsedString(1)) 'parameters CardIDList
-            Case "UNATTACH" ' unattach card from character
+            Case Actions.UNATTACH ' unattach card from character
                 OnCardUnattached(ParsedString(1)) ' Parameters: UniqueId
-            Case "DEAD" 'send to dead pile
+            Case Actions.DEAD 'send to dead pile
                 OnSendToDead(ParsedString(1), ParsedString(2))  ' Parameters: CardId, UniqueId
-            Case "TOKEN" 'Add token
+            Case Actions.TOKEN 'Add token
                 OnTokenAdded(ParsedString(1)) 'Parameter: UniqueID
-            Case "REMTOKEN" 'Parameter: UniqueID 'Remove token
+            Case Actions.REMTOKEN 'Parameter: UniqueID 'Remove token
                 OnTokenRemoved(ParsedString(1))
-            Case "SITEMOVE" 'Move site
+            Case Actions.SITEMOVE 'Move site
                 OnSiteMove(ParsedString(1))  'Parameters: SiteNumber
-            Case "SITECONT" 'Mark Controlled Site
+            Case Actions.SITECONT 'Mark Controlled Site
                 OnSiteControl(ParsedString(1))  'Parameters: SiteNumber
-            Case "SITELIB" 'Mark Liberated Site
+            Case Actions.SITELIB 'Mark Liberated Site
                 OnSiteLiberate(ParsedString(1))  'Parameters: SiteNumber
-            Case "SITEREM" 'Remove site and everything hanging there.
+            Case Actions.SITEREM 'Remove site and everything hanging there.
                 OnSiteRemove(ParsedString(1)) 'Parameters: PanelName
-            Case "CARDSHAND" ' Change cards in the hand
+            Case Actions.CARDSHAND ' Change cards in the hand
                 OnCardsInHandChanged(ParsedString(1))
-            Case "CARDSDECK" ' Change cards in the deck display only
+            Case Actions.CARDSDECK ' Change cards in the deck display only
                 OnCardsInDeckChanged(ParsedString(1))
-            Case "TWICHANGE" ' Alter twilight pool
+            Case Actions.TWICHANGED ' Alter twilight pool
                 OnTwilightChanged(ParsedString(1)) 'Parameters:amount
-            Case "TWIRESET" ' Reset twilight pool
+            Case Actions.TWIRESET ' Reset twilight pool
                 OnTwilightreset()
-            Case "THREATCHANGE" ' Alter threats pool
+            Case Actions.THREATSCHANGED ' Alter threats pool
                 OnThreatsChanged(ParsedString(1)) 'Parameters:amount
-            Case "SAVE"
+            Case Actions.SAVEGAME
                 OnSaveGame(ParsedString(1))
-            Case "LOAD"
+            Case Actions.LOADGAME
                 OnLoadGame(ParsedString(1))
-            Case "SAVEME"
+            Case Actions.SAVEGAMEME
                 OnSaveGameMe(ParsedString(1))
-            Case "LOADME"
+            Case Actions.LOADGAMEME
                 OnLoadGameMe(ParsedString(1))
-            Case "MYTURN"
+            Case Actions.MYTURN
                 OnOppTurnSet()
         End Select
     End Sub

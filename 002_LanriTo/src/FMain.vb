@@ -152,7 +152,7 @@ Public Class fMain
             ' nor ACCEPT.
             If Res = DialogResult.OK Then
                 If Not Me.playMain.Comm Is Nothing Then
-                    Me.playMain.Comm.BroadCast("SYSMSG", "Game Accepted. Please wait.")
+                    Me.playMain.Comm.BroadCast(Commands.SYSMSG, "Game Accepted. Please wait.")
                 End If
                 ' DeckPath must be set before Game.StartGame, which builds Game.Deck. Deck is
                 ' copied to the play area and the save game only after that call.
@@ -176,16 +176,16 @@ Public Class fMain
                 playMain.Game.Bid = oBid.Count
                 ' Sent as BID@<n>, e.g. BID@3. It goes before ACCEPT so the peer can record
                 ' the bid before it handles the acceptance.
-                sActn = "BID@" & playMain.Game.Bid
+                sActn = Actions.BID & Actions.CMDSEP & playMain.Game.Bid
                 If Not Me.playMain.Comm Is Nothing Then
-                    Me.playMain.Comm.BroadCast("ACTION", sActn)
+                    Me.playMain.Comm.BroadCast(Commands.ACTION, sActn)
                 End If
                 ' The requester set InGame to False in New Game, so this ACCEPT makes it run
                 ' StartGame. The accepter already set InGame to True in GameRequested, so the
                 ' ACCEPT it gets back is ignored.
-                sActn = "ACCEPT"
+                sActn = Actions.ACCEPT
                 If Not Me.playMain.Comm Is Nothing Then
-                    Me.playMain.Comm.BroadCast("ACTION", sActn)
+                    Me.playMain.Comm.BroadCast(Commands.ACTION, sActn)
                 End If
             End If
         End If
@@ -208,10 +208,10 @@ Public Class fMain
         ' message.
         GotMessage(sMessage)
         If Not Me.Server Is Nothing Then
-            Me.Server.Broadcast("SYSMSG", sMessage)
+            Me.Server.Broadcast(Commands.SYSMSG, sMessage)
         End If
         If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast("SYSMSG", sMessage)
+            Me.CLient.BroadCast(Commands.SYSMSG, sMessage)
         End If
     End Sub
 
@@ -255,10 +255,10 @@ Public Class fMain
 
     Private Sub ctrlChat_MessageAdded(ByVal sender As Object, ByVal Message As String) Handles ctrlChat.MessageAdded
         If Not Me.Server Is Nothing Then
-            Me.Server.Broadcast("CHAT", Message)
+            Me.Server.Broadcast(Commands.CHAT, Message)
         End If
         If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast("CHAT", Message)
+            Me.CLient.BroadCast(Commands.CHAT, Message)
         End If
     End Sub
 
@@ -372,13 +372,13 @@ Public Class fMain
                     ' If there is no dot after the last separator, the length is negative and
                     ' Substring throws. The Catch below then reports an invalid path.
                     sShortFile = sFile.Substring(i, sFile.LastIndexOf(".") - i)
-                    sActn = "LOADME@" & sShortFile
+                    sActn = Actions.LOADGAMEME & Actions.CMDSEP & sShortFile
                     ' ElseIf sends to the server only when it exists. Nothing is loaded
                     ' locally here; only the LOADME request is sent.
                     If Not Me.Server Is Nothing Then
-                        Me.Server.Broadcast("ACTION", sActn)
+                        Me.Server.Broadcast(Commands.ACTION, sActn)
                     ElseIf Not Me.CLient Is Nothing Then
-                        Me.CLient.BroadCast("ACTION", sActn)
+                        Me.CLient.BroadCast(Commands.ACTION, sActn)
                     Else
                         MessageBox.Show("You cant load a game until you are connected with another player")
                     End If
@@ -391,34 +391,34 @@ Public Class fMain
 
     Private Sub ManagerTwilightChanged(ByVal Value As Integer) Handles TwiManager.TwilightChanged
         Dim sActn As String
-        sActn = "TWICHANGE@" & Value
+        sActn = Actions.TWICHANGED & Actions.CMDSEP & Value
         If Not Me.Server Is Nothing Then
-            Me.Server.Broadcast("ACTION", sActn)
+            Me.Server.Broadcast(Commands.ACTION, sActn)
         End If
         If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast("ACTION", sActn)
+            Me.CLient.BroadCast(Commands.ACTION, sActn)
         End If
     End Sub
 
     Private Sub ManagerThreatsChanged(ByVal Value As Integer) Handles TwiManager.ThreatsChanged
         Dim sActn As String
-        sActn = "THREATCHANGE@" & Value
+        sActn = Actions.THREATSCHANGED & Actions.CMDSEP & Value
         If Not Me.Server Is Nothing Then
-            Me.Server.Broadcast("ACTION", sActn)
+            Me.Server.Broadcast(Commands.ACTION, sActn)
         End If
         If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast("ACTION", sActn)
+            Me.CLient.BroadCast(Commands.ACTION, sActn)
         End If
     End Sub
 
     Private Sub ManagerTwilightReset() Handles TwiManager.TwilightReset
         Dim sActn As String
-        sActn = "TWIRESET"
+        sActn = Actions.TWIRESET
         If Not Me.Server Is Nothing Then
-            Me.Server.Broadcast("ACTION", sActn)
+            Me.Server.Broadcast(Commands.ACTION, sActn)
         End If
         If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast("ACTION", sActn)
+            Me.CLient.BroadCast(Commands.ACTION, sActn)
         End If
     End Sub
 
@@ -440,7 +440,7 @@ Public Class fMain
             playMain.ClearGameTable()
             StartGame()
         ElseIf Not Me.playMain.Comm Is Nothing Then
-            Me.playMain.Comm.BroadCast("ACTION", Actions.REFUSE)
+            Me.playMain.Comm.BroadCast(Commands.ACTION, Actions.REFUSE)
         End If
     End Sub
 

@@ -22,14 +22,14 @@ Partial Public Class FileName
         'get the players to save.
         If Not oMain.Server Is Nothing Or Not oMain.CLient Is Nothing Then
             'Save filename for the players saved file
-            Dim sData As String = "SAVEME@" & txtFileName.Text
+            Dim sData As String = Actions.SAVEGAMEME & Actions.CMDSEP & txtFileName.Text
 
             ' When both a server and a client are set, only the server broadcasts.
             If Not oMain.Server Is Nothing Then
-                oMain.Server.Broadcast("ACTION", sData)
+                oMain.Server.Broadcast(Commands.ACTION, sData)
             ElseIf Not oMain.CLient Is Nothing Then
                 'Let client save into the correct folder
-                oMain.CLient.BroadCast("ACTION", sData)
+                oMain.CLient.BroadCast(Commands.ACTION, sData)
             End If
             'Save filename so it is shown when you
             'next save.

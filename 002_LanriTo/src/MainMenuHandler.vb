@@ -60,7 +60,7 @@ Public Class MainMenuHandler
         If oMain.CLient IsNot Nothing Then
             ' DISC is sent while the client still exists so the opponent learns of the
             ' departure. Connected is cleared whether or not anything was open.
-            oMain.CLient.BroadCast("DISC", " Disconnected")
+            oMain.CLient.BroadCast(Commands.DISCONNECT, " Disconnected")
             oMain.ctrlChat.AddSysMessage("You left the Chat")
             oMain.CLient = Nothing
         End If
@@ -110,12 +110,12 @@ Public Class MainMenuHandler
         ' The table is reset locally before the request goes out. The server takes precedence
         ' over the client. With neither, there is no opponent to ask, so the game is accepted
         ' at once.
-        Dim sMessage As String = "GAME@" & oMain.UserName
+        Dim sMessage As String = Actions.GAME & Actions.CMDSEP & oMain.UserName
         If oMain.Server IsNot Nothing Then
-            oMain.Server.Broadcast("ACTION", sMessage)
+            oMain.Server.Broadcast(Commands.ACTION, sMessage)
         Else
             If oMain.CLient IsNot Nothing Then
-                oMain.CLient.BroadCast("ACTION", sMessage)
+                oMain.CLient.BroadCast(Commands.ACTION, sMessage)
             Else
                 oMain.GameAccepted()
             End If
@@ -348,13 +348,13 @@ Public Class MainMenuHandler
             ' The opponent is told only after the file was written without error. Any failure
             ' shows the message and sends nothing, and the Finally block still closes the
             ' stream.
-            Dim sMessage As String = "SAVE@" & filename
+            Dim sMessage As String = Actions.SAVEGAME & Actions.CMDSEP & filename
             If initiatedByMe = True Then
                 If oMain.Server IsNot Nothing Then
-                    oMain.Server.Broadcast("ACTION", sMessage)
+                    oMain.Server.Broadcast(Commands.ACTION, sMessage)
                 Else
                     If oMain.CLient IsNot Nothing Then
-                        oMain.CLient.BroadCast("ACTION", sMessage)
+                        oMain.CLient.BroadCast(Commands.ACTION, sMessage)
                     End If
                 End If
             End If
@@ -604,13 +604,13 @@ Public Class MainMenuHandler
             Progress = Nothing
 
             ' LOAD@ is forwarded only after the whole table has been rebuilt.
-            Dim sMessage As String = "LOAD@" & filename
+            Dim sMessage As String = Actions.LOADGAME & Actions.CMDSEP & filename
             If initiatedByMe = True Then
                 If oMain.Server IsNot Nothing Then
-                    oMain.Server.Broadcast("ACTION", sMessage)
+                    oMain.Server.Broadcast(Commands.ACTION, sMessage)
                 Else
                     If oMain.CLient IsNot Nothing Then
-                        oMain.CLient.BroadCast("ACTION", sMessage)
+                        oMain.CLient.BroadCast(Commands.ACTION, sMessage)
                     End If
                 End If
             End If

@@ -56,14 +56,14 @@ Public Class PlayArea
     Private Sub GotBid(ByVal Message As String) Handles _Game.GotBid
         If Not _comm Is Nothing Then
             CType(Me.Parent, fMain).GotSysMessage("You: " & Message)
-            _comm.BroadCast("SYSMSG", Message)
+            _comm.BroadCast(Commands.SYSMSG, Message)
         End If
     End Sub
 
     Private Sub DeckValidate(ByVal Message As String) Handles _Game.DeckValidate
         If Not _comm Is Nothing Then
             CType(Me.Parent, fMain).GotSysMessage(Message)
-            _comm.BroadCast("SYSMSG", Message)
+            _comm.BroadCast(Commands.SYSMSG, Message)
         End If
     End Sub
 
@@ -834,11 +834,11 @@ Public Class PlayArea
         If Not _comm Is Nothing Then
             Select Case Type
                 Case eType.Chat
-                    _comm.BroadCast("CHAT", Message)
+                    _comm.BroadCast(Commands.CHAT, Message)
                 Case eType.Command
-                    _comm.BroadCast("ACTION", Message)
+                    _comm.BroadCast(Commands.ACTION, Message)
                 Case eType.SysMsg
-                    _comm.BroadCast("SYSMSG", Message)
+                    _comm.BroadCast(Commands.SYSMSG, Message)
                     CType(Me.Parent, fMain).GotSysMessage("You: " & Message)
             End Select
         End If
@@ -907,7 +907,7 @@ Public Class PlayArea
         Me.lblCards.Text = "Draw:" & _Game.DrawDeck.Count
         ' The opponent's client shows this count through SetCardsInOppDeck, so it is sent after
         ' each change to the deck.
-        SendMessage(eType.Command, "CARDSDECK@" & _Game.DrawDeck.Count)
+        SendMessage(eType.Command, Actions.CARDSDECK & Actions.CMDSEP & _Game.DrawDeck.Count)
 
     End Sub
     Public Sub SetCardsInOppDeck(ByVal Cards As Integer)
@@ -915,7 +915,7 @@ Public Class PlayArea
     End Sub
     Friend Sub UpdateCardsInHand()
         ' Sent after each change to the hand so the opponent's count stays current.
-        SendMessage(eType.Command, "CARDSHAND@" & Hand.Count)
+        SendMessage(eType.Command, Actions.CARDSHAND & Actions.CMDSEP & Hand.Count)
     End Sub
     Private Sub HandMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles pnlHand.MouseUp
 
@@ -1022,14 +1022,14 @@ Public Class PlayArea
             AddCardToTable(ctrlCard, eLocation.Ring)
             ' Each card is announced with its UniqueID so the opponent's AddOppFrodoAndRing and
             ' later moves refer to the same card.
-            strMessage = "PLAY@" & Card.ID & "@" & Card.UniqueID
+            strMessage = Actions.PLAY & Actions.CMDSEP & Card.ID & Actions.CMDSEP & Card.UniqueID
             SendMessage(eType.Command, strMessage)
 
             Card = _Game.FrodoAndRing.GetTopCard
             ctrlCard = New ctrlCard(Card)
             CheckFrodoOrRing(ctrlCard, True)
             AddCardToTable(ctrlCard, eLocation.Ring)
-            strMessage = "PLAY@" & Card.ID & "@" & Card.UniqueID
+            strMessage = Actions.PLAY & Actions.CMDSEP & Card.ID & Actions.CMDSEP & Card.UniqueID
             SendMessage(eType.Command, strMessage)
             ' This needs the two top FrodoAndRing cards to be one Frodo and one Ring, so that
             ' CheckFrodoOrRing has set both fields.
@@ -1138,7 +1138,7 @@ Public Class PlayArea
             Dim ctrlCard As New ctrlCard(Card)
             ctrlCard.PLayArea = Me
             pnlSiteHolder.Controls.Add(ctrlCard)
-            strMessage = "SITE@" & intSiteNumber & "@" & ctrlCard.MelvoLinCard.ID
+            strMessage = Actions.SITE & Actions.CMDSEP & intSiteNumber & Actions.CMDSEP & ctrlCard.MelvoLinCard.ID
             SendMessage(eType.Command, strMessage)
         End If
 
@@ -1222,7 +1222,7 @@ Public Class PlayArea
             ' ShowCards(String) on the receiving side.
             If i <> intHowMany - 1 Then strShow = strShow & ";"
         Next
-        SendMessage(eType.Command, "SHOW@" & strShow)
+        SendMessage(eType.Command, Actions.SHOW & Actions.CMDSEP & strShow)
 
     End Sub
     Private Sub ShowHand(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuShowHand.Click
@@ -1232,7 +1232,7 @@ Public Class PlayArea
             strShow = strShow & CType(Hand(i), ctrlCard).MelvoLinCard.ID
             If i <> Hand.Count - 1 Then strShow = strShow & ";"
         Next
-        SendMessage(eType.Command, "SHOW@" & strShow)
+        SendMessage(eType.Command, Actions.SHOW & Actions.CMDSEP & strShow)
     End Sub
     Private Sub DiscardRandom(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDiscardRandom.Click
 
@@ -1244,7 +1244,7 @@ Public Class PlayArea
             SendMessage(eType.SysMsg, "Discards " & ctrlCard.MelvoLinCard.Tittle & " randomly")
             ' The card's ID and UniqueID are sent before it moves to the discard pile so the
             ' opponent can match the same card.
-            SendMessage(eType.Command, "DISCARD@" & ctrlCard.MelvoLinCard.ID & "@" & ctrlCard.MelvoLinCard.UniqueID)
+            SendMessage(eType.Command, Actions.DISCARD & Actions.CMDSEP & ctrlCard.MelvoLinCard.ID & Actions.CMDSEP & ctrlCard.MelvoLinCard.UniqueID)
             AddCardToTable(ctrlCard, eLocation.Discard)
             UpdateCardsInHand()
         End If
@@ -1441,7 +1441,7 @@ Public Class PlayArea
         btnMyFellow.Text = "Hide Fellowship"
         btnOppFellow.Text = "Show Fellowship"
         ' The opponent runs oppTurnSet on receiving MYTURN, which mirrors this display.
-        SendMessage(eType.Command, "MYTURN")
+        SendMessage(eType.Command, Actions.MYTURN)
         SendMessage(eType.Chat, "Starts their turn - hiding your fellowship")
     End Sub
     Public Sub oppTurnSet()

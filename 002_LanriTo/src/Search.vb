@@ -105,7 +105,7 @@ Partial Public Class Search
             NewCard = New ctrlCard(Card)
             _Table.AddCardToTable(NewCard, eLocation.TableMine)
             ' The opponent mirrors the play using "PLAY@" plus the card ID and UniqueID.
-            sMessage = "PLAY@" & Card.ID & "@" & Card.UniqueID
+            sMessage = Actions.PLAY & Actions.CMDSEP & Card.ID & Actions.CMDSEP & Card.UniqueID
             _Table.SendMessage(eType.Command, sMessage)
 
             'Get the correct CardPanel and then remove the 
@@ -151,7 +151,7 @@ Partial Public Class Search
                 ' location code.
                 If CardCT.MelvoLinCard.UniqueID = Card.MelvoLinCard.UniqueID Then
                     'Send command to opponent telling them to remove the card from view
-                    _Table.SendMessage(eType.Command, "REMOVE@" & Location & "@" & CardCT.MelvoLinCard.UniqueID)
+                    _Table.SendMessage(eType.Command, Actions.REMOVE & Actions.CMDSEP & Location & Actions.CMDSEP & CardCT.MelvoLinCard.UniqueID)
                     ctrl.Controls.Remove(CardCT)
                 End If
             End If

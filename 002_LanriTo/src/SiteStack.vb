@@ -97,7 +97,7 @@ Public Class SiteStack
             If TypeOf (ctl) Is ctrlCard Then
                 c = CType(ctl, ctrlCard)
                 If c.MelvoLinCard.UniqueID = Card.MelvoLinCard.UniqueID Then
-                    _Table.SendMessage(eType.Command, "REMOVE@" & Location & "@" & c.MelvoLinCard.UniqueID)
+                    _Table.SendMessage(eType.Command, Actions.REMOVE & Actions.CMDSEP & Location & Actions.CMDSEP & c.MelvoLinCard.UniqueID)
                     ctrl.Controls.Remove(c)
                 End If
             End If

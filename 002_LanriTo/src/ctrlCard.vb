@@ -616,9 +616,9 @@ Public Class ctrlCard
         If Not (_PlayArea.Comm Is Nothing) Then
             Select Case Type
                 Case Connect.eType.Chat
-                    _PlayArea.Comm.BroadCast("CHAT", Message)
+                    _PlayArea.Comm.BroadCast(Commands.CHAT, Message)
                 Case Connect.eType.Command
-                    _PlayArea.Comm.BroadCast("ACTION", Message)
+                    _PlayArea.Comm.BroadCast(Commands.ACTION, Message)
                 Case Connect.eType.SysMsg
                     _PlayArea.SendMessage(Connect.eType.SysMsg, Message)
             End Select
@@ -669,7 +669,7 @@ Public Class ctrlCard
 
                 ' MOVE is sent after any left press and release, even one that did not move the
                 ' card.
-                sMsg = "MOVE@" & _Card.UniqueID & "@" & GetCardRelativeLocation()
+                sMsg = Actions.MOVE & Actions.CMDSEP & _Card.UniqueID & Actions.CMDSEP & GetCardRelativeLocation()
 
                 SendMessage(Connect.eType.Command, sMsg)
             End If
@@ -707,7 +707,7 @@ Public Class ctrlCard
             Dim sMsg As String
             ' The message carries the host's UniqueID first, then the attached card's. A click on
             ' the card being attached sends nothing.
-            sMsg = "ATTACH@" & _Card.UniqueID & "@" & CardToAttach.MelvoLinCard.UniqueID
+            sMsg = Actions.ATTACH & Actions.CMDSEP & _Card.UniqueID & Actions.CMDSEP & CardToAttach.MelvoLinCard.UniqueID
             If Not CardToAttach Is Me Then SendMessage(Connect.eType.Command, sMsg)
         End If
     End Sub
@@ -848,7 +848,7 @@ Public Class ctrlCard
         If bTell Then
             ' CStr on an enum gives its numeric value, so the opponent must read the same
             ' eCardLocation numbering.
-            SendMessage(Connect.eType.Command, "REMOVE@" & CStr(prevLoc) & "@" & _Card.UniqueID)
+            SendMessage(Connect.eType.Command, Actions.REMOVE & Actions.CMDSEP & CStr(prevLoc) & Actions.CMDSEP & _Card.UniqueID)
         End If
 
         _CardLoc = Location
@@ -972,7 +972,7 @@ Public Class ctrlCard
 
         _PlayArea.AddCardToTable(Me, eLocation.TableMine)
 
-        sMsg = "PLAY@" & _Card.ID & "@" & _Card.UniqueID
+        sMsg = Actions.PLAY & Actions.CMDSEP & _Card.ID & Actions.CMDSEP & _Card.UniqueID
         SendMessage(Connect.eType.Command, sMsg)
 
         SendMessage(Connect.eType.SysMsg, "Plays " & _Card.Tittle)
@@ -991,7 +991,7 @@ Public Class ctrlCard
         Unattach()
 
         message = Me._Card.UniqueID
-        SendMessage(Connect.eType.Command, "UNATTACH@" & message)
+        SendMessage(Connect.eType.Command, Actions.UNATTACH & Actions.CMDSEP & message)
 
     End Sub
 
@@ -999,7 +999,7 @@ Public Class ctrlCard
 
         AddWound()
 
-        SendMessage(Connect.eType.Command, "WOUND@" & Me._Card.UniqueID)
+        SendMessage(Connect.eType.Command, Actions.WOUND & Actions.CMDSEP & Me._Card.UniqueID)
         SendMessage(Connect.eType.SysMsg, "Wounds " & _Card.Tittle)
     End Sub
 
@@ -1007,11 +1007,11 @@ Public Class ctrlCard
         AddBurden()
 
         If _Card.Side = "Frodo" Then
-            SendMessage(Connect.eType.Command, "BURDEN")
+            SendMessage(Connect.eType.Command, Actions.BURDEN)
 
             SendMessage(Connect.eType.SysMsg, "Adds a Burden to " & _Card.Tittle)
         Else
-            SendMessage(Connect.eType.Command, "TOKEN@" & Me._Card.UniqueID)
+            SendMessage(Connect.eType.Command, Actions.TOKEN & Actions.CMDSEP & Me._Card.UniqueID)
             SendMessage(Connect.eType.SysMsg, "Adds a Token to " & _Card.Tittle)
         End If
     End Sub
@@ -1020,14 +1020,14 @@ Public Class ctrlCard
     Private Sub Discard(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDiscard.Click, mnuDDiscard.Click
         ' DISCARD is sent before Discard(True), so the REMOVE messages for attached cards follow
         ' it.
-        SendMessage(Connect.eType.Command, "DISCARD@" & Me._Card.ID & "@" & Me._Card.UniqueID)
+        SendMessage(Connect.eType.Command, Actions.DISCARD & Actions.CMDSEP & Me._Card.ID & Actions.CMDSEP & Me._Card.UniqueID)
         Discard(True)
         SendMessage(Connect.eType.SysMsg, "Discards " & _Card.Tittle)
         _PlayArea.UpdateCardsInHand()
     End Sub
 
     Private Sub Dead(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDead.Click
-        SendMessage(Connect.eType.Command, "DEAD@" & Me._Card.ID & "@" & Me._Card.UniqueID)
+        SendMessage(Connect.eType.Command, Actions.DEAD & Actions.CMDSEP & Me._Card.ID & Actions.CMDSEP & Me._Card.UniqueID)
         SendToDead(True)
         SendMessage(Connect.eType.SysMsg, "Puts " & _Card.Tittle & " in DeadPile")
         _PlayArea.UpdateCardsInHand()
@@ -1169,7 +1169,7 @@ Public Class ctrlCard
     Private Sub Heal(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHeal.Click
         If Me._Wounds.Count > 0 Then
             HealWound()
-            SendMessage(Connect.eType.Command, "HEAL@" & Me._Card.UniqueID)
+            SendMessage(Connect.eType.Command, Actions.HEAL & Actions.CMDSEP & Me._Card.UniqueID)
             SendMessage(Connect.eType.SysMsg, "Heals " & _Card.Tittle)
         End If
 
@@ -1180,10 +1180,10 @@ Public Class ctrlCard
             RemoveBurden()
 
             If _Card.Side = "Frodo" Then
-                SendMessage(Connect.eType.Command, "REMBURDEN")
+                SendMessage(Connect.eType.Command, Actions.REMBURDEN)
                 SendMessage(Connect.eType.SysMsg, "Removes Burden from " & _Card.Tittle)
             Else
-                SendMessage(Connect.eType.Command, "REMTOKEN@" & Me._Card.UniqueID)
+                SendMessage(Connect.eType.Command, Actions.REMTOKEN & Actions.CMDSEP & Me._Card.UniqueID)
             End If
         End If
     End Sub
@@ -1240,7 +1240,7 @@ Public Class ctrlCard
         iSite = Convert.ToInt32(Me.Parent.Name.Substring(5))
         _PlayArea.MoveTo(iSite, True)
 
-        SendMessage(Connect.eType.Command, "SITEMOVE@" & CStr(iSite))
+        SendMessage(Connect.eType.Command, Actions.SITEMOVE & Actions.CMDSEP & CStr(iSite))
     End Sub
 
     Private Sub ControlSite(ByVal sender As Object, ByVal e As EventArgs) Handles mnuControl.Click
@@ -1252,7 +1252,7 @@ Public Class ctrlCard
             Dim iSite As String
             ' Only the sixth character is sent, so this reads just one digit of the site number.
             iSite = SiteName.Substring(5, 1)
-            SendMessage(Connect.eType.Command, "SITECONT@" & iSite)
+            SendMessage(Connect.eType.Command, Actions.SITECONT & Actions.CMDSEP & iSite)
         End If
     End Sub
 
@@ -1264,7 +1264,7 @@ Public Class ctrlCard
             SiteName = Me.Parent.Name
             Dim iSite As String
             iSite = SiteName.Substring(5, 1)
-            SendMessage(Connect.eType.Command, "SITELIB@" & iSite)
+            SendMessage(Connect.eType.Command, Actions.SITELIB & Actions.CMDSEP & iSite)
         End If
     End Sub
 
@@ -1276,7 +1276,7 @@ Public Class ctrlCard
         ' this card and leaves Me.Parent as Nothing.
         RemoveSite()
 
-        SendMessage(Connect.eType.Command, "SITEREM@" & SiteName)
+        SendMessage(Connect.eType.Command, Actions.SITEREM & Actions.CMDSEP & SiteName)
     End Sub
 
 
@@ -1359,14 +1359,14 @@ Public Class ctrlCard
             _PlayArea.AddCardToTable(Me, eLocation.TableMine)
 
             Dim sMsg As String
-            sMsg = "PLAY@" & _Card.ID & "@" & _Card.UniqueID
+            sMsg = Actions.PLAY & Actions.CMDSEP & _Card.ID & Actions.CMDSEP & _Card.UniqueID
             SendMessage(Connect.eType.Command, sMsg)
 
             SendMessage(Connect.eType.SysMsg, "Plays " & _Card.Tittle)
 
             _PlayArea.UpdateCardsInHand()
         ElseIf Me.CardLoc = eCardLocation.Table And _MyCard Then
-            SendMessage(Connect.eType.Command, "DISCARD@" & Me._Card.ID & "@" & Me._Card.UniqueID)
+            SendMessage(Connect.eType.Command, Actions.DISCARD & Actions.CMDSEP & Me._Card.ID & Actions.CMDSEP & Me._Card.UniqueID)
             Discard(True)
             SendMessage(Connect.eType.SysMsg, "Discards " & _Card.Tittle)
             _PlayArea.UpdateCardsInHand()
