@@ -85,7 +85,7 @@ Public Class ChatControl
         'Do we need to add a carriage return?
         If bStarted Then
             'Add carriage return
-            rtfChat.AppendText(Convert.ToChar(13) & Convert.ToChar(10))
+            rtfChat.AppendText(vbCrLf)
         Else
             'Do not add carriage return
             bStarted = True

@@ -228,7 +228,7 @@ Public Class fMain
         oDisp.setPlayArea(True, Me.playMain, Me.TwiManager, Me.ctrlChat)
         Me.Visible = True
         If XmlSettings.UserName = "" Then
-            MessageBox.Show("This is your first time using this version of MELVOLIN" & Convert.ToChar(13) & "Please enter the name you wish to play as", "Enter your name")
+            MessageBox.Show("This is your first time using this version of MELVOLIN" & vbCr & "Please enter the name you wish to play as", "Enter your name")
         End If
         ' The loop repeats until a non-empty name is stored, so the form stays blocked here
         ' until the user enters one.
@@ -429,7 +429,7 @@ Public Class fMain
             Me.Invoke(New CommandParser.GameRequestedEventHandler(AddressOf GameRequested), New Object() {Challenger})
             Exit Sub
         End If
-        Res = MessageBox.Show(Me, Challenger & " " & "requests a Game." & Convert.ToChar(13) & "Accept?", Me.Text, MessageBoxButtons.YesNo)
+        Res = MessageBox.Show(Me, Challenger & " " & "requests a Game." & vbCr & "Accept?", Me.Text, MessageBoxButtons.YesNo)
         If Res = DialogResult.Yes Then
             ' Reset order matters: a fresh game, InGame set to True, counters and table
             ' cleared, and only then the deck dialog.

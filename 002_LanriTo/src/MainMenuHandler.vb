@@ -171,7 +171,7 @@ Public Class MainMenuHandler
         If initiatedByMe Then
             Dim dlgResume As DialogResult
 
-            dlgResume = MessageBox.Show(oMain, "Your opponent requests the Game to be saved." & Convert.ToChar(13) & "Accept?", oMain.Text, MessageBoxButtons.YesNo)
+            dlgResume = MessageBox.Show(oMain, "Your opponent requests the Game to be saved." & vbCr & "Accept?", oMain.Text, MessageBoxButtons.YesNo)
 
             If dlgResume = Windows.Forms.DialogResult.No Then
                 Exit Sub
@@ -394,7 +394,7 @@ Public Class MainMenuHandler
         If initiatedByMe = True Then
             Dim dlgResume As DialogResult
 
-            dlgResume = MessageBox.Show(oMain, "Opponent requests loading the saved game " & filename & ".sds" & Convert.ToChar(13) & "Accept?", oMain.Text, MessageBoxButtons.YesNo)
+            dlgResume = MessageBox.Show(oMain, "Opponent requests loading the saved game " & filename & ".sds" & vbCr & "Accept?", oMain.Text, MessageBoxButtons.YesNo)
 
             If dlgResume = Windows.Forms.DialogResult.No Then
                 Exit Sub

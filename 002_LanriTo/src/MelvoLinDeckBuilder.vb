@@ -344,7 +344,7 @@ Public Class MelvoLinDeckBuilder
         If lstSites.Items.Count <> 9 Then bValid = False
         If Not bValid Then
             Dim d As DialogResult
-            d = MessageBox.Show("Your deck is Illegal for play." & Convert.ToChar(13) & Convert.ToChar(10) & "Are you sure you want to save?", Application.ProductName, MessageBoxButtons.OKCancel)
+            d = MessageBox.Show("Your deck is Illegal for play." & vbCrLf & "Are you sure you want to save?", Application.ProductName, MessageBoxButtons.OKCancel)
             If d = DialogResult.OK Then
                 Return True
             Else : Return False
@@ -721,16 +721,16 @@ Public Class MelvoLinDeckBuilder
                 If drCards(0)("Side").ToString = "P" Then
                     sDesc = sDesc & "[" & drCards(0)("Twilight").ToString & "]"
                 End If
-                sDesc = sDesc & Convert.ToChar(13) & Convert.ToChar(10)
-                sDesc = sDesc & drCards(0)("CardType").ToString & Convert.ToChar(13) & Convert.ToChar(10)
+                sDesc = sDesc & vbCrLf
+                sDesc = sDesc & drCards(0)("CardType").ToString & vbCrLf
                 If drCards(0)("Strength").ToString <> "" Then
-                    sDesc = sDesc & "S:" & drCards(0)("Strength").ToString & Convert.ToChar(13) & Convert.ToChar(10)
+                    sDesc = sDesc & "S:" & drCards(0)("Strength").ToString & vbCrLf
                 End If
                 If drCards(0)("Vitality").ToString <> "" Then
-                    sDesc = sDesc & "V:" & drCards(0)("Vitality").ToString & Convert.ToChar(13) & Convert.ToChar(10)
+                    sDesc = sDesc & "V:" & drCards(0)("Vitality").ToString & vbCrLf
                 End If
                 If drCards(0)("Signet_SiteNumber").ToString <> "" Then
-                    sDesc = sDesc & "S/N:" & drCards(0)("Signet_SiteNumber").ToString & Convert.ToChar(13) & Convert.ToChar(10)
+                    sDesc = sDesc & "S/N:" & drCards(0)("Signet_SiteNumber").ToString & vbCrLf
                 End If
                 sDesc += drCards(0)("Text").ToString
                 rtfCardText.Text = sDesc

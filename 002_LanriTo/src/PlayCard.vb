@@ -149,16 +149,16 @@ Public Class PlayCard
         If Me._Side = "P" Then
             FullCard = FullCard & "[" & Me._Twi & "]"
         End If
-        FullCard = FullCard & Convert.ToChar(13) & Convert.ToChar(10)
-        FullCard = FullCard & Me._CType & Convert.ToChar(13) & Convert.ToChar(10)
+        FullCard = FullCard & vbCrLf
+        FullCard = FullCard & Me._CType & vbCrLf
         If Me._Str <> "" Then
-            FullCard = FullCard & "S:" & Me._Str & Convert.ToChar(13) & Convert.ToChar(10)
+            FullCard = FullCard & "S:" & Me._Str & vbCrLf
         End If
         If Me._Vit <> "" Then
-            FullCard = FullCard & "V:" & Me._Vit & Convert.ToChar(13) & Convert.ToChar(10)
+            FullCard = FullCard & "V:" & Me._Vit & vbCrLf
         End If
         If Me._Sign <> "" Then
-            FullCard = FullCard & "S/N:" & Me._Sign & Convert.ToChar(13) & Convert.ToChar(10)
+            FullCard = FullCard & "S/N:" & Me._Sign & vbCrLf
         End If
         FullCard = FullCard & Me._Text
         Me._FullTxt = FullCard
