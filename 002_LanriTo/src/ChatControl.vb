@@ -1,4 +1,3 @@
-Imports Connect.TestLibrary
 Imports System.Diagnostics
 
 ''' <summary>

@@ -1,4 +1,3 @@
-Imports Connect.Game
 Imports System.IO
 Imports System.String
 

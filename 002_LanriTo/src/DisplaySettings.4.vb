@@ -328,7 +328,6 @@ Partial Public Class DisplaySettings
 
         Dim oBrush As SolidBrush
         Dim oText As SolidBrush
-        Dim i As Integer
         Dim oGraphics As Drawing.Graphics
 
         ' Index is -1 when there is no item to draw. Returning here keeps the table and image-list
@@ -378,7 +377,6 @@ Partial Public Class DisplaySettings
         Dim oTextBrush As SolidBrush
         Dim oColorBrush As SolidBrush
 
-        Dim i As Integer
         Dim oGraphics As Drawing.Graphics
 
         If (e.Index < 0) Then Return
@@ -427,7 +425,6 @@ Partial Public Class DisplaySettings
 
         Dim oBrush As SolidBrush
         Dim oText As SolidBrush
-        Dim i As Integer
         Dim oGraphics As Drawing.Graphics
 
         If (e.Index < 0) Then Return
@@ -464,7 +461,6 @@ Partial Public Class DisplaySettings
         Dim oTextBrush As SolidBrush
         Dim oColorBrush As SolidBrush
 
-        Dim i As Integer
         Dim oGraphics As Drawing.Graphics
 
         If (e.Index < 0) Then Return

@@ -12,7 +12,6 @@ Partial Public Class DisplaySettings
         Dim shouldHighlight As Boolean
         Dim g As Graphics
         Dim outline As Pen
-        Dim No As Integer
         'adds nothing if the value is out of range
         If e.Index < 0 Then
         Else
@@ -67,7 +66,6 @@ Partial Public Class DisplaySettings
         Dim shouldHighlight As Boolean
         Dim g As Graphics
         Dim outline As Pen
-        Dim No As Integer
         'adds nothing if the value is out of range
         If e.Index < 0 Then
         Else

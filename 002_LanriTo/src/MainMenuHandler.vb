@@ -163,7 +163,6 @@ Public Class MainMenuHandler
         Dim fs As System.IO.FileStream
         Dim oCard As ctrlCard
         Dim pCard As PlayCard
-        Dim SGCard As SaveGameCtrlCard
         Dim sItem As String
         Dim tControl As Control
         Dim I As Integer
@@ -285,13 +284,13 @@ Public Class MainMenuHandler
         For I = 0 To 8
             ' Expects pnlSites to have at least nine child panels. If a site panel holds more
             ' than one card, the last card seen wins. An empty panel keeps "none" and -1.
-            Dim tCtrl As Control = oMain.playMain.pnlSites.Controls(Convert.ToInt32(I))
+            Dim tCtrl As Control = oMain.playMain.pnlSites.Controls(I)
             If tCtrl.Controls.Count > 0 Then
                 For Each tControl In tCtrl.Controls
                     If TypeOf tControl Is ctrlCard Then
-                        SaveGame.SiteCards(I) = (CType(tControl, ctrlCard)._Card.ID)
+                        SaveGame.SiteCards(I) = CType(tControl, ctrlCard)._Card.ID
                         If CType(tControl, ctrlCard).SiteCont IsNot Nothing Then
-                            SaveGame.SiteTokens(I) = (CType(tControl, ctrlCard).SiteCont.Color)
+                            SaveGame.SiteTokens(I) = CType(tControl, ctrlCard).SiteCont.Color
                         Else
                             SaveGame.SiteTokens(I) = -1
                         End If
@@ -524,11 +523,11 @@ Public Class MainMenuHandler
                     copCard.PLayArea = oMain.playMain
                     cCtrl.Controls.Add(copCard)
 
-                    ' Token 4 calls ControlSite(True) and 5 calls ControlSite(False). Any
+                    ' SiteMine calls ControlSite(True) and SiteOpposition ControlSite(False). Any
                     ' other value, including -1, calls neither.
-                    If Convert.ToInt32(LoadGame.SiteTokens.Item(I)) = 4 Then
+                    If Convert.ToInt32(LoadGame.SiteTokens.Item(I)) = eTokenColor.SiteMine Then
                         copCard.ControlSite(True)
-                    ElseIf Convert.ToInt32(LoadGame.SiteTokens.Item(I)) = 5 Then
+                    ElseIf Convert.ToInt32(LoadGame.SiteTokens.Item(I)) = eTokenColor.SiteOpposition Then
                         copCard.ControlSite(False)
                     End If
                 End If

@@ -594,10 +594,9 @@ Public Class PlayArea
     End Sub
     Public Sub ShowCards(ByVal CardList As String)
 
-        Dim Temp As String = CardList
         ' CardList holds card IDs separated by ";", as built by the SHOW messages, and is empty
         ' for an empty hand. The cards are shown read-only and cannot be shuffled.
-        Dim Cards As String() = Temp.Split(New Char() {Convert.ToChar(";")}, StringSplitOptions.RemoveEmptyEntries)
+        Dim Cards As String() = CardList.Split(New Char() {Convert.ToChar(";")}, StringSplitOptions.RemoveEmptyEntries)
         Dim Search As New PlayCardCollection
         Dim i As Integer
         For i = 0 To Cards.GetUpperBound(0)
@@ -804,7 +803,7 @@ Public Class PlayArea
             ' Cards are centred in the hand panel: (90 - 70) / 2 = 10. The vertical step is the
             ' panel height divided by the card count, 520 / 8 = 65 for a full hand, so the
             ' 105-pixel cards overlap.
-            Dim lngLeft As Integer = ((pnlHand.Width - 70) / 2)
+            Dim lngLeft As Integer = ((pnlHand.Width - CardWidth) / 2)
             Dim lngTop As Integer = pnlHand.Height / Hand.Count
             Dim intCnt As Integer
             For intCnt = 0 To Hand.Count - 1

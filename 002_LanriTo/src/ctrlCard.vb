@@ -158,7 +158,7 @@ Public Class ctrlCard
 
     Private Function IsCardFellowShip() As Boolean
         ' Ring cards and Frodo's side count as fellowship.
-        If _Card.Side = "F" Or _Card.Side = "R" Or _Card.Side = FRODO Then
+        If _Card.Side = FELLOWSHIP Or _Card.Side = RING Or _Card.Side = FRODO Then
             Return True
         Else
             Return False
@@ -166,7 +166,7 @@ Public Class ctrlCard
     End Function
 
     Private Function IsCardShadow() As Boolean
-        If _Card.Side = "S" Then
+        If _Card.Side = SHADOW Then
             Return True
         Else
             Return False
@@ -925,7 +925,7 @@ Public Class ctrlCard
 
         ' Possession token items are not switched here and keep whatever Enabled state they
         ' already have.
-        If _Card.Side = "Frodo" Or _Card.CardType = "Condition" Then
+        If _Card.Side = FRODO Or _Card.CardType = "Condition" Then
             mnuBurden.Enabled = Allow
             mnuRemBurden.Enabled = Allow
         End If
@@ -1006,7 +1006,7 @@ Public Class ctrlCard
     Private Sub Burden(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuBurden.Click
         AddBurden()
 
-        If _Card.Side = "Frodo" Then
+        If _Card.Side = FRODO Then
             SendMessage(Connect.eType.Command, Actions.BURDEN)
 
             SendMessage(Connect.eType.SysMsg, "Adds a Burden to " & _Card.Tittle)
@@ -1179,7 +1179,7 @@ Public Class ctrlCard
         If Me._Burdens.Count > 0 Then
             RemoveBurden()
 
-            If _Card.Side = "Frodo" Then
+            If _Card.Side = FRODO Then
                 SendMessage(Connect.eType.Command, Actions.REMBURDEN)
                 SendMessage(Connect.eType.SysMsg, "Removes Burden from " & _Card.Tittle)
             Else
