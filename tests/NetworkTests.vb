@@ -113,7 +113,7 @@ Public Class NetworkTests
             End Using
             Assert.Equal("Server is not active. Try again.", ui.Texts(2))
             Assert.Contains("Could not connect to Server", main.ctrlChat.rtfChat.Text)
-            Assert.Null(main.CLient)
+            Assert.Null(main.Client)
             Assert.DoesNotContain(" Client", main.Text)
         Finally
             main.Close()
@@ -179,7 +179,7 @@ Public Class NetworkTests
             Using New Ui(Ui.Press("Connect"))
                 main.mnuConn.PerformClick()
             End Using
-            Assert.True(Ui.WaitFor(Function() main.CLient Is Nothing))
+            Assert.True(Ui.WaitFor(Function() main.Client Is Nothing))
             Assert.Contains("Please change your UserName and try again", main.ctrlChat.rtfChat.Text)
             Assert.DoesNotContain(" Client", main.Text)
             server.UserName = "Host"

@@ -83,7 +83,7 @@ Public Class StartupTests
                          f.Close()
                      End Sub,
                      Sub(f)
-                         texts.Add(CType(f, About).rtfCopytights.Text)
+                         texts.Add(CType(f, About).rtfCopyrights.Text)
                          f.Close()
                      End Sub,
                      Sub(f)

@@ -11,7 +11,7 @@ Partial Class About
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents rtfCopytights As System.Windows.Forms.RichTextBox
+    Friend WithEvents rtfCopyrights As System.Windows.Forms.RichTextBox
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -21,24 +21,24 @@ Partial Class About
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.rtfCopytights = New System.Windows.Forms.RichTextBox()
+        Me.rtfCopyrights = New System.Windows.Forms.RichTextBox()
         Me.SuspendLayout()
         '
-        'rtfCopytights
+        'rtfCopyrights
         '
-        Me.rtfCopytights.Dock = System.Windows.Forms.DockStyle.Top
-        Me.rtfCopytights.Location = New System.Drawing.Point(0, 0)
-        Me.rtfCopytights.Name = "rtfCopytights"
-        Me.rtfCopytights.ReadOnly = True
-        Me.rtfCopytights.Size = New System.Drawing.Size(522, 400)
-        Me.rtfCopytights.TabIndex = 0
-        Me.rtfCopytights.Text = ""
+        Me.rtfCopyrights.Dock = System.Windows.Forms.DockStyle.Top
+        Me.rtfCopyrights.Location = New System.Drawing.Point(0, 0)
+        Me.rtfCopyrights.Name = "rtfCopyrights"
+        Me.rtfCopyrights.ReadOnly = True
+        Me.rtfCopyrights.Size = New System.Drawing.Size(522, 400)
+        Me.rtfCopyrights.TabIndex = 0
+        Me.rtfCopyrights.Text = ""
         '
         'About
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(522, 400)
-        Me.Controls.Add(Me.rtfCopytights)
+        Me.Controls.Add(Me.rtfCopyrights)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "About"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

@@ -8,7 +8,7 @@ Public Class About
         ' Each vbCrLf is a line break, and two in a row leave a blank line between sections. The string is assigned to Text, not Rtf, so it
         ' shows unformatted. The version line reads Application.ProductVersion at each load, so it
         ' follows the assembly version.
-        rtfCopytights.Text = _
+        rtfCopyrights.Text = _
             "DISCLAIMER: THIS SOFTWARE IS NOT PRODUCED OR ENDORSED IN ANY WAY BY DECIPHER, INC OR NEW LINE " + _
             "PRODUCTIONS,INC. " + vbCrLf + vbCrLf + _
             "This Sofware is freeware. You may not sell it, rent it or otherwise make profit of it in any way." + _

@@ -21,7 +21,7 @@ Public Class CommandParser
     Public Delegate Sub HealEventHandler(ByVal UniqueID As String)
     Public Delegate Sub CardRemoveEventHandler(ByVal Location As String, ByVal UniqueID As String)
     Public Delegate Sub ShowCardsEventHandler(ByVal CardList As String)
-    Public Delegate Sub UnAttachEventHandler(ByVal ToUnatach As String)
+    Public Delegate Sub UnAttachEventHandler(ByVal ToUnattach As String)
     Public Delegate Sub SendToDeadEventHandler(ByVal CardID As String, ByVal UniqueId As String)
     Public Delegate Sub TokenAddedEventHandler(ByVal UniqueID As String)
     Public Delegate Sub TokenRemovedEventHandler(ByVal UniqueID As String)
@@ -142,7 +142,7 @@ Public Class CommandParser
             Case Actions.TWICHANGED ' Alter twilight pool
                 OnTwilightChanged(ParsedString(1)) 'Parameters:amount
             Case Actions.TWIRESET ' Reset twilight pool
-                OnTwilightreset()
+                OnTwilightReset()
             Case Actions.THREATSCHANGED ' Alter threats pool
                 OnThreatsChanged(ParsedString(1)) 'Parameters:amount
             Case Actions.SAVEGAME
@@ -176,7 +176,7 @@ Public Class CommandParser
     Private Sub OnThreatsChanged(ByVal value As String)
         RaiseEvent ThreatsChanged(Convert.ToInt32(value))
     End Sub
-    Private Sub OnTwilightreset()
+    Private Sub OnTwilightReset()
         RaiseEvent TwilightReset()
     End Sub
     Private Sub OnCardPlayed(ByVal CardID As String, ByVal UniqueID As String)

@@ -14,7 +14,7 @@ Public Class fMain
 #Region "Properties"
     Friend WithEvents Server As Connect.ConnServer
 
-    Friend WithEvents CLient As Connect.ConnClient
+    Friend WithEvents Client As Connect.ConnClient
 
     Dim WithEvents _Parser As CommandParser
 
@@ -104,7 +104,7 @@ Public Class fMain
         _UserName = XmlSettings.UserName
     End Sub
 
-    Friend Sub GotMessage(ByVal Message As String) Handles Server.GotMessage, CLient.GotMessage
+    Friend Sub GotMessage(ByVal Message As String) Handles Server.GotMessage, Client.GotMessage
         If Me.InvokeRequired Then
             ' Invoke blocks the network thread until the UI thread has added the message.
             Me.Invoke(New MessageAddedHandler(AddressOf GotMessage), New Object() {Message})
@@ -113,7 +113,7 @@ Public Class fMain
         End If
     End Sub
 
-    Friend Sub GotSysMessage(ByVal Message As String) Handles Server.GotSysMessage, CLient.GotSysMessage
+    Friend Sub GotSysMessage(ByVal Message As String) Handles Server.GotSysMessage, Client.GotSysMessage
         If Me.InvokeRequired Then
             Me.Invoke(New SysMessageAddedHandler(AddressOf GotSysMessage), New Object() {Message})
         Else
@@ -125,7 +125,7 @@ Public Class fMain
     ''' Parse raises the parser's events on this same thread, usually the connection's thread.
     ''' That is why each handler below that touches controls does its own InvokeRequired check.
     ''' </summary>
-    Private Sub GotAction(ByVal Action As String) Handles Server.GotAction, CLient.GotAction
+    Private Sub GotAction(ByVal Action As String) Handles Server.GotAction, Client.GotAction
         _Parser.Parse(Action)
     End Sub
 
@@ -136,7 +136,7 @@ Public Class fMain
         If Not Me.Server Is Nothing Then
             Me.Text &= " Server"
         End If
-        If Not Me.CLient Is Nothing Then
+        If Not Me.Client Is Nothing Then
             Me.Text &= " Client"
         End If
     End Sub
@@ -195,9 +195,9 @@ Public Class fMain
     Private Sub FlipCoin()
         Dim i As Integer
         Dim sMessage As String
-        Dim oX As New Random
+        Dim oRandom As New Random
         ' Next(2) returns 0 or 1, giving heads or tails with equal odds.
-        i = oX.Next(2)
+        i = oRandom.Next(2)
         If i = 0 Then
             sMessage = "Coin Flip is Heads"
         Else
@@ -210,8 +210,8 @@ Public Class fMain
         If Not Me.Server Is Nothing Then
             Me.Server.Broadcast(Commands.SYSMSG, sMessage)
         End If
-        If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast(Commands.SYSMSG, sMessage)
+        If Not Me.Client Is Nothing Then
+            Me.Client.BroadCast(Commands.SYSMSG, sMessage)
         End If
     End Sub
 
@@ -233,7 +233,7 @@ Public Class fMain
         ' The loop repeats until a non-empty name is stored, so the form stays blocked here
         ' until the user enters one.
         Do While XmlSettings.UserName = ""
-            XmlSettings.UserName = oMenuHandler.GetPLayerName
+            XmlSettings.UserName = oMenuHandler.GetPlayerName
             _UserName = XmlSettings.UserName
             If XmlSettings.UserName = "" Then
                 MessageBox.Show("You must enter a name before playing")
@@ -257,12 +257,12 @@ Public Class fMain
         If Not Me.Server Is Nothing Then
             Me.Server.Broadcast(Commands.CHAT, Message)
         End If
-        If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast(Commands.CHAT, Message)
+        If Not Me.Client Is Nothing Then
+            Me.Client.BroadCast(Commands.CHAT, Message)
         End If
     End Sub
 
-    Private Sub CLient_GotConnected() Handles CLient.GotConnected
+    Private Sub CLient_GotConnected() Handles Client.GotConnected
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf CLient_GotConnected))
         Else
@@ -274,13 +274,13 @@ Public Class fMain
     ''' <summary>
     ''' Only the client side is cleared here; Server keeps its value.
     ''' </summary>
-    Private Sub ServerDisConnected() Handles CLient.ServerDisconnected
+    Private Sub ServerDisconnected() Handles Client.ServerDisconnected
         ' A refusal or a disconnect arrives on the connection's thread.
         If Me.InvokeRequired Then
-            Me.Invoke(New MethodInvoker(AddressOf ServerDisConnected))
+            Me.Invoke(New MethodInvoker(AddressOf ServerDisconnected))
         Else
             Me.Connected = False
-            Me.CLient = Nothing
+            Me.Client = Nothing
             Me.playMain.Comm = Nothing
             SetText()
         End If
@@ -325,7 +325,7 @@ Public Class fMain
             oMenuHandler.ShowCardViewer(mnuControl.Checked)
         End If
         If mnuControl Is mnuName Then
-            XmlSettings.UserName = oMenuHandler.GetPLayerName
+            XmlSettings.UserName = oMenuHandler.GetPlayerName
             _UserName = XmlSettings.UserName
         End If
         If mnuControl Is mnuDisplay Then
@@ -345,7 +345,7 @@ Public Class fMain
             ' With no connection the game is saved at once under the fixed name "saveGame".
             ' When connected, there must be a game in progress, and the FileName dialog asks
             ' for a name.
-            If Me.Server Is Nothing And Me.CLient Is Nothing Then
+            If Me.Server Is Nothing And Me.Client Is Nothing Then
                 oMenuHandler.SaveGame("saveGame", False)
             Else
                 If playMain.InGame = False Then
@@ -377,8 +377,8 @@ Public Class fMain
                     ' locally here; only the LOADME request is sent.
                     If Not Me.Server Is Nothing Then
                         Me.Server.Broadcast(Commands.ACTION, sActn)
-                    ElseIf Not Me.CLient Is Nothing Then
-                        Me.CLient.BroadCast(Commands.ACTION, sActn)
+                    ElseIf Not Me.Client Is Nothing Then
+                        Me.Client.BroadCast(Commands.ACTION, sActn)
                     Else
                         MessageBox.Show("You cant load a game until you are connected with another player")
                     End If
@@ -395,8 +395,8 @@ Public Class fMain
         If Not Me.Server Is Nothing Then
             Me.Server.Broadcast(Commands.ACTION, sActn)
         End If
-        If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast(Commands.ACTION, sActn)
+        If Not Me.Client Is Nothing Then
+            Me.Client.BroadCast(Commands.ACTION, sActn)
         End If
     End Sub
 
@@ -406,8 +406,8 @@ Public Class fMain
         If Not Me.Server Is Nothing Then
             Me.Server.Broadcast(Commands.ACTION, sActn)
         End If
-        If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast(Commands.ACTION, sActn)
+        If Not Me.Client Is Nothing Then
+            Me.Client.BroadCast(Commands.ACTION, sActn)
         End If
     End Sub
 
@@ -417,8 +417,8 @@ Public Class fMain
         If Not Me.Server Is Nothing Then
             Me.Server.Broadcast(Commands.ACTION, sActn)
         End If
-        If Not Me.CLient Is Nothing Then
-            Me.CLient.BroadCast(Commands.ACTION, sActn)
+        If Not Me.Client Is Nothing Then
+            Me.Client.BroadCast(Commands.ACTION, sActn)
         End If
     End Sub
 
@@ -587,11 +587,11 @@ Public Class fMain
         End If
     End Sub
 
-    Private Sub UnAttach(ByVal ToUnatach As String) Handles _Parser.UnAttach
+    Private Sub UnAttach(ByVal ToUnattach As String) Handles _Parser.UnAttach
         If Me.InvokeRequired Then
-            Me.Invoke(New CommandParser.UnAttachEventHandler(AddressOf UnAttach), New Object() {ToUnatach})
+            Me.Invoke(New CommandParser.UnAttachEventHandler(AddressOf UnAttach), New Object() {ToUnattach})
         Else
-            playMain.UnattachCard(ToUnatach)
+            playMain.UnattachCard(ToUnattach)
         End If
 
     End Sub

@@ -1,7 +1,7 @@
 Partial Public Class FileName
 
     ''' <summary>
-    ''' The main form is kept so the Save button can reach its Server and CLient connections.
+    ''' The main form is kept so the Save button can reach its Server and Client connections.
     ''' </summary>
     Public Sub New(ByVal fMain As fMain)
         MyBase.New()
@@ -20,16 +20,16 @@ Partial Public Class FileName
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         'Check for a connection before trying to
         'get the players to save.
-        If Not oMain.Server Is Nothing Or Not oMain.CLient Is Nothing Then
+        If Not oMain.Server Is Nothing Or Not oMain.Client Is Nothing Then
             'Save filename for the players saved file
             Dim sData As String = Actions.SAVEGAMEME & Actions.CMDSEP & txtFileName.Text
 
             ' When both a server and a client are set, only the server broadcasts.
             If Not oMain.Server Is Nothing Then
                 oMain.Server.Broadcast(Commands.ACTION, sData)
-            ElseIf Not oMain.CLient Is Nothing Then
+            ElseIf Not oMain.Client Is Nothing Then
                 'Let client save into the correct folder
-                oMain.CLient.BroadCast(Commands.ACTION, sData)
+                oMain.Client.BroadCast(Commands.ACTION, sData)
             End If
             'Save filename so it is shown when you
             'next save.

@@ -32,19 +32,19 @@ Public Class MainMenuHandler
         If dlgConnect.ShowDialog(oMain) <> DialogResult.OK Then Exit Sub
 
         ' A fresh client replaces any previous one. On failure it is reset to Nothing, because
-        ' the other actions test CLient for Nothing to decide whether to broadcast.
-        oMain.CLient = New Global.Connect.ConnClient
+        ' the other actions test Client for Nothing to decide whether to broadcast.
+        oMain.Client = New Global.Connect.ConnClient
 
         Try
-            oMain.CLient.Connect(dlgConnect.txtConnect.Text, oMain.UserName)
+            oMain.Client.Connect(dlgConnect.txtConnect.Text, oMain.UserName)
             ' The play area only gets the client once Connect has returned without throwing.
-            oMain.playMain.Comm = oMain.CLient
+            oMain.playMain.Comm = oMain.Client
         Catch e As Global.Connect.ServerNotActiveException
             MessageBox.Show(e.Message)
-            oMain.CLient = Nothing
+            oMain.Client = Nothing
         Catch e As Exception
             MessageBox.Show(e.Message)
-            oMain.CLient = Nothing
+            oMain.Client = Nothing
         End Try
 
     End Sub
@@ -57,12 +57,12 @@ Public Class MainMenuHandler
             oMain.Server = Nothing
         End If
 
-        If oMain.CLient IsNot Nothing Then
+        If oMain.Client IsNot Nothing Then
             ' DISC is sent while the client still exists so the opponent learns of the
             ' departure. Connected is cleared whether or not anything was open.
-            oMain.CLient.BroadCast(Commands.DISCONNECT, " Disconnected")
+            oMain.Client.BroadCast(Commands.DISCONNECT, " Disconnected")
             oMain.ctrlChat.AddSysMessage("You left the Chat")
-            oMain.CLient = Nothing
+            oMain.Client = Nothing
         End If
         oMain.Connected = False
         oMain.playMain.Comm = Nothing
@@ -88,7 +88,7 @@ Public Class MainMenuHandler
         oMain.ShowCard = Value
     End Sub
 
-    Public Function GetPLayerName() As String
+    Public Function GetPlayerName() As String
         Dim dlgName As New Name
 
         dlgName.PlayerName = oMain.UserName
@@ -114,8 +114,8 @@ Public Class MainMenuHandler
         If oMain.Server IsNot Nothing Then
             oMain.Server.Broadcast(Commands.ACTION, sMessage)
         Else
-            If oMain.CLient IsNot Nothing Then
-                oMain.CLient.BroadCast(Commands.ACTION, sMessage)
+            If oMain.Client IsNot Nothing Then
+                oMain.Client.BroadCast(Commands.ACTION, sMessage)
             Else
                 oMain.GameAccepted()
             End If
@@ -156,10 +156,10 @@ Public Class MainMenuHandler
     End Function
 
     ''' <summary>
-    ''' initiatedByMe decides both whether the accept prompt is shown and whether SAVE@filename
+    ''' requestedByOpponent decides both whether the accept prompt is shown and whether SAVE@filename
     ''' is sent on after writing. Declining the prompt leaves everything untouched.
     ''' </summary>
-    Public Sub SaveGame(ByVal filename As String, ByVal initiatedByMe As Boolean)
+    Public Sub SaveGame(ByVal filename As String, ByVal requestedByOpponent As Boolean)
         Dim fs As System.IO.FileStream
         Dim oCard As ctrlCard
         Dim pCard As PlayCard
@@ -167,7 +167,7 @@ Public Class MainMenuHandler
         Dim tControl As Control
         Dim I As Integer
 
-        If initiatedByMe Then
+        If requestedByOpponent Then
             Dim dlgResume As DialogResult
 
             dlgResume = MessageBox.Show(oMain, "Your opponent requests the Game to be saved." & vbCr & "Accept?", oMain.Text, MessageBoxButtons.YesNo)
@@ -348,12 +348,12 @@ Public Class MainMenuHandler
             ' shows the message and sends nothing, and the Finally block still closes the
             ' stream.
             Dim sMessage As String = Actions.SAVEGAME & Actions.CMDSEP & filename
-            If initiatedByMe = True Then
+            If requestedByOpponent = True Then
                 If oMain.Server IsNot Nothing Then
                     oMain.Server.Broadcast(Commands.ACTION, sMessage)
                 Else
-                    If oMain.CLient IsNot Nothing Then
-                        oMain.CLient.BroadCast(Commands.ACTION, sMessage)
+                    If oMain.Client IsNot Nothing Then
+                        oMain.Client.BroadCast(Commands.ACTION, sMessage)
                     End If
                 End If
             End If
@@ -368,10 +368,10 @@ Public Class MainMenuHandler
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the table from a save written by SaveGame. initiatedByMe works as in SaveGame:
+    ''' Rebuilds the table from a save written by SaveGame. requestedByOpponent works as in SaveGame:
     ''' it controls the prompt and whether LOAD@filename is forwarded.
     ''' </summary>
-    Public Sub LoadGame(ByVal filename As String, ByVal initiatedByMe As Boolean)
+    Public Sub LoadGame(ByVal filename As String, ByVal requestedByOpponent As Boolean)
         Dim LoadGame As SaveGame
         Dim fs As System.IO.FileStream
         Dim Game As MelvoLinGame
@@ -390,7 +390,7 @@ Public Class MainMenuHandler
         Dim iBurden As Integer
         Dim iWounds As Integer
 
-        If initiatedByMe = True Then
+        If requestedByOpponent = True Then
             Dim dlgResume As DialogResult
 
             dlgResume = MessageBox.Show(oMain, "Opponent requests loading the saved game " & filename & ".sds" & vbCr & "Accept?", oMain.Text, MessageBoxButtons.YesNo)
@@ -520,7 +520,7 @@ Public Class MainMenuHandler
                         cCtrl.Controls.Clear()
                     End If
                     copCard = New ctrlCard(Game.GetCard(CType(LoadGame.SiteCards.Item(I), String)))
-                    copCard.PLayArea = oMain.playMain
+                    copCard.PlayArea = oMain.playMain
                     cCtrl.Controls.Add(copCard)
 
                     ' SiteMine calls ControlSite(True) and SiteOpposition ControlSite(False). Any
@@ -604,12 +604,12 @@ Public Class MainMenuHandler
 
             ' LOAD@ is forwarded only after the whole table has been rebuilt.
             Dim sMessage As String = Actions.LOADGAME & Actions.CMDSEP & filename
-            If initiatedByMe = True Then
+            If requestedByOpponent = True Then
                 If oMain.Server IsNot Nothing Then
                     oMain.Server.Broadcast(Commands.ACTION, sMessage)
                 Else
-                    If oMain.CLient IsNot Nothing Then
-                        oMain.CLient.BroadCast(Commands.ACTION, sMessage)
+                    If oMain.Client IsNot Nothing Then
+                        oMain.Client.BroadCast(Commands.ACTION, sMessage)
                     End If
                 End If
             End If

@@ -22,7 +22,7 @@ Public Class PlayArea
     Private _CardsInSiteStack As New ArrayList
     Private _CardPic As CardPic
     Private _CurCard As ctrlCard
-    Private _ToAtttach As ctrlCard
+    Private _ToAttach As ctrlCard
     Private _AtchCard As Boolean
     Private _AtchToken As Boolean
     Private _InGame As Boolean
@@ -194,10 +194,10 @@ Public Class PlayArea
     End Property
     Public Property ToAttachCard() As ctrlCard
         Get
-            Return _ToAtttach
+            Return _ToAttach
         End Get
         Set(ByVal Value As ctrlCard)
-            _ToAtttach = Value
+            _ToAttach = Value
         End Set
     End Property
     Public Property SaveGame() As SaveGame
@@ -292,7 +292,7 @@ Public Class PlayArea
         End If
 
         Dim ctrl As New ctrlCard(_Game.GetCard(SiteID))
-        ctrl.PLayArea = Me
+        ctrl.PlayArea = Me
         pnl.Controls.Add(ctrl)
 
     End Sub
@@ -300,7 +300,7 @@ Public Class PlayArea
 
         Dim ctrl As Control
         Dim ptControlLoc As Point
-        Card.PLayArea = Me
+        Card.PlayArea = Me
 
         Select Case Location
             Case eLocation.Ring
@@ -378,7 +378,7 @@ Public Class PlayArea
     End Sub
     Public Sub AddOppFrodoAndRing(ByVal Card As ctrlCard)
 
-        Card.PLayArea = Me
+        Card.PlayArea = Me
         CheckFrodoOrRing(Card, False)
         GameTable.Controls.Add(Card)
         _CardsInTable.Add(Card)
@@ -1135,7 +1135,7 @@ Public Class PlayArea
 
         If Not Card Is Nothing Then
             Dim ctrlCard As New ctrlCard(Card)
-            ctrlCard.PLayArea = Me
+            ctrlCard.PlayArea = Me
             pnlSiteHolder.Controls.Add(ctrlCard)
             strMessage = Actions.SITE & Actions.CMDSEP & intSiteNumber & Actions.CMDSEP & ctrlCard.MelvoLinCard.ID
             SendMessage(eType.Command, strMessage)

@@ -36,17 +36,17 @@
     ''' old one is left empty.
     ''' </summary>
     Public Sub Shuffle()
-        Dim Ransom As New PlayCardCollection
+        Dim Shuffled As New PlayCardCollection
         Dim I As Integer
         Dim Idx As Integer
         Dim Card As PlayCard
         For I = 0 To Me._PlayDeck.Count - 1
             Idx = Ran.Next(Me._PlayDeck.Count)
             Card = Me._PlayDeck.Item(Idx)
-            Ransom.Add(Card)
+            Shuffled.Add(Card)
             Me._PlayDeck.RemoveAt(Idx)
         Next
-        Me._PlayDeck = Ransom
+        Me._PlayDeck = Shuffled
     End Sub
 
 End Class

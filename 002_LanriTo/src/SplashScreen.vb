@@ -57,16 +57,16 @@ Public Class SplashScreen
         If connectForm.ShowDialog(Me.oMain) <> DialogResult.OK Then Exit Sub
         ' A fresh client is created for each attempt. It is handed to the play area only if
         ' Connect returns.
-        oMain.CLient = New Connect.ConnClient
+        oMain.Client = New Connect.ConnClient
         Try
-            oMain.CLient.Connect(connectForm.txtConnect.Text, oMain.UserName)
-            oMain.playMain.Comm = oMain.CLient
+            oMain.Client.Connect(connectForm.txtConnect.Text, oMain.UserName)
+            oMain.playMain.Comm = oMain.Client
         Catch ex As Connect.ServerNotActiveException
             MessageBox.Show(ex.Message)
-            oMain.CLient = Nothing
+            oMain.Client = Nothing
         Catch excp As Exception
             MessageBox.Show(excp.Message)
-            oMain.CLient = Nothing
+            oMain.Client = Nothing
         End Try
     End Sub
     Private Sub Button2_OnMouseOver(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.MouseEnter

@@ -284,13 +284,13 @@ Public Class ctrlCard
     End Property
 
 
-    Public Property PLayArea() As PlayArea
+    Public Property PlayArea() As PlayArea
         Get
             Return _PlayArea
         End Get
         Set(ByVal value As PlayArea)
             _PlayArea = value
-            ' The game is cached here, so PLayArea must be set before the deck menu items are
+            ' The game is cached here, so PlayArea must be set before the deck menu items are
             ' used.
             _game = _PlayArea.Game
         End Set
