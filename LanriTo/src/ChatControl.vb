@@ -144,8 +144,6 @@ Public Class ChatControl
 
     Private Sub LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkClickedEventArgs) Handles rtfChat.LinkClicked
         'Open up the link in a browser
-        Dim ieProcess As Process = New Process
-
         'Only web addresses are handed to the browser
         Dim linkUri As Uri = Nothing
         ' Text with no scheme is tried again as an http address.
@@ -156,7 +154,7 @@ Public Class ChatControl
         If linkUri Is Nothing OrElse (linkUri.Scheme <> Uri.UriSchemeHttp AndAlso linkUri.Scheme <> Uri.UriSchemeHttps) Then Exit Sub
 
         'Start the process
-        ieProcess = Process.Start(linkUri.AbsoluteUri)
+        Process.Start(linkUri.AbsoluteUri)
     End Sub
 
     Private Sub txtInput_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtInput.KeyDown
@@ -258,7 +256,7 @@ Public Class ChatControl
             controlName = miCurCtl.Controls(i)
             If controlName.Name = "pnlExpandedChat" Then
                 pnlChatBox = CType(controlName, Panel)
-                Me.Parent = CType(pnlChatBox, Control)
+                Me.Parent = pnlChatBox
                 pnlChatBox.BringToFront()
             End If
         Next
@@ -359,7 +357,7 @@ Public Class ChatControl
                     controlName = pnlChatBox.Controls(j)
                     If controlName.Name = "pnlChat" Then
                         pnlDestBox = CType(controlName, Panel)
-                        Me.Parent = CType(pnlDestBox, Control)
+                        Me.Parent = pnlDestBox
                     End If
                 Next
             End If
