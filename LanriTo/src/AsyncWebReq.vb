@@ -48,8 +48,7 @@ Public Class AsyncWebReq
 
         ' Start the Asynchronous request. _
         '     The RespCallback will be called when the request completes
-        Dim cb As IAsyncResult = _
-            Request.BeginGetResponse(AddressOf RespCallback, rs)
+        Request.BeginGetResponse(AddressOf RespCallback, rs)
     End Sub
 
     ' Handles the remote request response

@@ -189,8 +189,7 @@ Public Class MelvoLinGame
 
     Public Function GetCard(ByVal CardId As String) As PlayCard
         Dim xNode As Xml.XmlNode = Me._Xdb.GetNode("//*[ID='" & CardId & "']")
-        Dim card As New PlayCard(xNode)
-        Return card
+        Return New PlayCard(xNode)
     End Function
     Public ReadOnly Property Deck() As Deck
         Get
@@ -298,8 +297,7 @@ Public Class MelvoLinGame
     ''' SiteNumber is the string key set at load, such as "1" for the first site.
     ''' </summary>
     Public Function GetSite(ByVal SiteNumber As String) As PlayCard
-        Dim Card As PlayCard = CType(Me._PlayDeck.Sites.Item(SiteNumber), PlayCard)
-        Return Card
+        Return CType(Me._PlayDeck.Sites.Item(SiteNumber), PlayCard)
     End Function
     Public Sub ShuffleDeck()
         Me._PlayDeck.Shuffle()

@@ -794,8 +794,7 @@ Public Class PlayArea
     End Function
     Private Function TokenLoc() As Point
         ' Bottom-left corner of the table, 50 pixels above the bottom edge.
-        Dim pt As New Point(0, Me.Height - 50)
-        Return pt
+        Return New Point(0, Me.Height - 50)
     End Function
     Public Sub ArrangeCards()
 
